@@ -1,0 +1,66 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MeS1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileTool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetTool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LanguageT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpTool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewFile1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFile1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveFile1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents asSaveFile1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Exte1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LTOOLS1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LTOOLS2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LTOOLS3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutTool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Top1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents TPage2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SendLEDTool As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Exit2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StS1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
+    Friend WithEvents Jindu1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents ZktextTool As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Ac_f As System.Windows.Forms.ImageList
+    Friend WithEvents Ac_f1 As System.Windows.Forms.ImageList
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Pic1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Pic5 As System.Windows.Forms.PictureBox
+    Friend WithEvents Pic3 As System.Windows.Forms.PictureBox
+    Friend WithEvents Pic4 As System.Windows.Forms.PictureBox
+    Friend WithEvents Pic2 As System.Windows.Forms.PictureBox
+    Friend WithEvents La1 As System.Windows.Forms.Label
+    Friend WithEvents La5 As System.Windows.Forms.Label
+    Friend WithEvents La4 As System.Windows.Forms.Label
+    Friend WithEvents La3 As System.Windows.Forms.Label
+    Friend WithEvents La2 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents TPage1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents led_id As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents PingID As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents CTA1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents AT0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Tool4 As System.Windows.Forms.ToolStrip
+    Friend WithEvents TT1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TT2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TT3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TT4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TT5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Tool3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents TS1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TS2 As System.Windows.Forms.ToolStripButton
+
+End Class

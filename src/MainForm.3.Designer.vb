@@ -1,0 +1,51 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TS3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TS4 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TS5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Tool2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents TA2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AT1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CTR1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents CTS1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents S1Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents S2Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents S3Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents S4Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents S5Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents S6Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CTT1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ST1Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ST2Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ST3Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ST4Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ST5Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ST6Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SysI As System.Windows.Forms.ImageList
+    Friend WithEvents led_pag As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents RTF1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents TA5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SysA As System.Windows.Forms.ImageList
+    Friend WithEvents SysS As System.Windows.Forms.ImageList
+    Friend WithEvents SysT As System.Windows.Forms.ImageList
+    Friend WithEvents YDTool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FGTool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZKTool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AT9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QTTool As System.Windows.Forms.ToolStripMenuItem
+End Class
