@@ -20,9 +20,6 @@ Partial Public Class MainForm
     Private Delegate Sub MarshalToForm(ByVal action As String, ByVal textToAdd As String)
 
     '***************************************************************************
-    Private Delegate Sub ReadInputReportDelegate _
-       (ByVal hidHandle As SafeFileHandle, ByVal readHandle As SafeFileHandle, ByVal writeHandle As SafeFileHandle, _
-        ByRef myDeviceDetected As Boolean, ByRef readBuffer() As Byte, ByRef success As Boolean)
     '***************************************************************************
 #End Region
 

@@ -89,16 +89,6 @@ Partial Public Class MainForm
         Return redat
     End Function
 
-    Public SPI_SETFONTSMOOTHING,
-        SPIF_UPDATEINIFILE
-
-    Public Declare Function SystemParametersInfo Lib "user32.dll" _
-    Alias "SystemParametersInfoA" _
-    (ByVal uiAction As Long,
-     ByVal uiParam As Long,
-     ByRef pvParam As Long,
-     ByVal fWinIni As Long) As Boolean
-
 
     ''' <summary>
     ''' Turns Hexsj into bytes, two hex digits each; Hexsj must have an even length. i is always

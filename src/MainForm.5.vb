@@ -121,13 +121,11 @@ Data_New_Csh:
         Call [JM_ini_New](Document_Path)
         ' On_ini is False while the saved data loads and becomes True only afterwards.
         On_ini = True
-        ' Both ports use 115200 baud, 8N1. A threshold of 1 raises DataReceived for every byte.
+        ' Both ports use 115200 baud, 8N1. ReceivedBytesThreshold keeps its default of 1, so DataReceived fires for every byte.
         SerialPort1.BaudRate = 115200
-        SerialPort1.ReceivedBytesThreshold = 1
         SerialPort1.DataBits = 8 : SerialPort1.Parity = System.IO.Ports.Parity.None : SerialPort1.StopBits = System.IO.Ports.StopBits.One
         ComSP1.BaudRate = 115200
         ComSP1.ReadBufferSize = 26
-        ComSP1.ReceivedBytesThreshold = 1
         ComSP1.DataBits = 8 : ComSP1.Parity = System.IO.Ports.Parity.None : ComSP1.StopBits = System.IO.Ports.StopBits.One
         YL_Ture = GetINI("System", "YL_Ture", "", SySpath)
         STYL1.Checked = False

@@ -1494,6 +1494,7 @@ ErrHandler:
         Dim fr As FORMATRANGE
         Dim gr As Graphics = Graphics.FromImage(bmp)
         gr.Clear(RTB.BackColor)
+        bmp.SetResolution(gr.DpiX, gr.DpiY)
         fr.chrg.cpMin = 0
         fr.chrg.cpMax = RTB.TextLength
         fr.hdc = gr.GetHdc
@@ -1527,6 +1528,7 @@ ErrHandler:
         Dim fr As FORMATRANGE
         Dim gr As Graphics = Graphics.FromImage(bmp)
         gr.Clear(Color.Black)
+        bmp.SetResolution(gr.DpiX, gr.DpiY)
         fr.chrg.cpMin = 0
         fr.chrg.cpMax = RTB.TextLength
         fr.hdc = gr.GetHdc
