@@ -255,7 +255,7 @@ Partial Public Class MainForm
         End If
         ' This point is reached when the settings query gets no valid reply. The status then shows
         ' that no device answered.
-        ComTool1.Image = SysI.Images(10)
+        ComTool1.Image = SysI.Images(7)
         ComTool1.Text = "Auto HID"
         ZktextTool.Text = GetINI("COMtext", "COM_Text9", "", LanguageFile)
         Me.Enabled = True
