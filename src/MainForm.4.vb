@@ -462,7 +462,7 @@ L0:
         ElseIf LED_Type = "YK" Then
             RTF1.SaveFile(My.Application.Info.DirectoryPath & "\WorkData\Data.YKLED")
         ElseIf LED_Type = "RB" Then
-            RTF1.SaveFile(My.Application.Info.DirectoryPath & "\WorkData\Data.RBLED")
+            RTF_SaveFile(RTF1, My.Application.Info.DirectoryPath & "\WorkData\Data.RBLED")
         End If
         ' Font smoothing is turned back on unless WZXX_ZCB_Ture is "0".
         If WZXX_ZCB_Ture <> "0" Then

@@ -190,7 +190,7 @@ Partial Public Class MainForm
                             Else
                                 TIM_P(0) = Val(Mid(RTFT.Text, 42, 2))
                             End If
-                            TIM_P(1) = Val(Mid(RTFT.Text, 46, 2))
+                            TIM_P(1) = Val(Mid(RTFT.Text, 44, 2))
                             TIM_P(3) = Val(Mid(RTFT.Text, 54, 2)) '停留时间
                             TIM_P(4) = 1
                             Pil_Main(LED_No, ik + 1, Time_YL(Ad, Ad_x, TIM_P(0), Color_Data_TXT_TWD(TIM_P(1))))

@@ -394,6 +394,7 @@ Partial Public Class MainForm
             Dim strSelectedFile() As String = choseFile.FileNames
             Dim strTempFiles As String = ""
             strTempFiles = strSelectedFile(0)
+            WriteINI("System", "JMGFile_path", strTempFiles, SySpath)
             JM_ini_New(strTempFiles)
 
         End If
@@ -407,7 +408,7 @@ Partial Public Class MainForm
             ' A stored path whose file no longer exists falls through to the Save dialog.
             If System.IO.File.Exists(strFileName) = False Then GoTo SAA1
 
-            RTF1.SaveFile(strFileName)
+            RTF_SaveFile(RTF1, strFileName)
             Exit Sub
         End If
 SAA1:
@@ -430,7 +431,7 @@ SAA1:
             strTempFiles = strSelectedFile(0)
             ' The chosen path is stored so a later Save writes to it without asking.
             WriteINI("System", "JMGFile_path", strTempFiles, SySpath)      '保存原来的文件名，以便下次不用重新选择
-            RTF1.SaveFile(strTempFiles)
+            RTF_SaveFile(RTF1, strTempFiles)
             Win_ini(200)                   '刷新一体
         End If
     End Sub
@@ -454,7 +455,7 @@ SAA1:
             Dim strTempFiles As String = ""
             strTempFiles = strSelectedFile(0)
             WriteINI("System", "JMGFile_path", strTempFiles, SySpath)      '保存原来的文件名，以便下次不用重新选择
-            RTF1.SaveFile(strTempFiles)
+            RTF_SaveFile(RTF1, strTempFiles)
             Win_ini(200)                   '刷新一体
         End If
     End Sub

@@ -799,6 +799,27 @@ ErrHandler:
         End If
     End Function
 
+    ''' <summary>
+    ''' Writes the program text of RTF as an RTF file, as RTF.SaveFile(Path) does on Windows. Mono's
+    ''' RTF writer leaves some "}" unescaped after a "{", which breaks the text RTF kept between
+    ''' [TWR] tags when the file is opened again.
+    ''' </summary>
+    Public Sub RTF_SaveFile(ByVal RTF As RichTextBox, ByVal Path As String)
+        Dim Data As New System.Text.StringBuilder("{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}\f0 ")
+        For Each Ch As Char In RTF.Text
+            If Ch = "\"c Or Ch = "{"c Or Ch = "}"c Then
+                Data.Append("\" & Ch)
+            ElseIf Ch = vbLf Then
+                Data.Append("\par" & vbCrLf)
+            ElseIf AscW(Ch) > 127 Then
+                Data.Append("\u" & AscW(Ch) & "?")
+            ElseIf Ch <> vbCr Then
+                Data.Append(Ch)
+            End If
+        Next
+        System.IO.File.WriteAllText(Path, Data.Append("}").ToString())
+    End Sub
+
     Public Function RTF_Del(ByVal LED_No1 As Integer) As Integer
         Dim startPos As Long = InStr(MainForm.RTF1.Text, "[ID" & Str_3(LED_No1 + LED_Page * 5) & "]")
         Dim endPos As Long = InStrRev(MainForm.RTF1.Text, "[ID" & Str_3(LED_No1 + LED_Page * 5) & "]")
@@ -1595,7 +1616,7 @@ ErrHandler:
             ElseIf lineW = X Then
                 MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength
                 MainForm.Ri1.SelectionLength = 1
-                MainForm.Ri1.SelectedRtf = RTF1.SelectedRtf
+                MainForm.Ri1.SelectedRtf = RTF1.SelectedRtf.Replace("\par" & vbLf & "}", "}")
                 MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength
                 MainForm.Ri1.SelectionLength = 1
                 MainForm.Ri1.SelectedText = vbCrLf
@@ -1608,14 +1629,14 @@ ErrHandler:
             ElseIf lineW < X Then
                 MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength
                 MainForm.Ri1.SelectionLength = 1
-                MainForm.Ri1.SelectedRtf = RTF1.SelectedRtf
+                MainForm.Ri1.SelectedRtf = RTF1.SelectedRtf.Replace("\par" & vbLf & "}", "}")
             Else
                 MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength
                 MainForm.Ri1.SelectionLength = 1
                 MainForm.Ri1.SelectedText = vbCrLf
                 MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength
                 MainForm.Ri1.SelectionLength = 1
-                MainForm.Ri1.SelectedRtf = RTF1.SelectedRtf
+                MainForm.Ri1.SelectedRtf = RTF1.SelectedRtf.Replace("\par" & vbLf & "}", "}")
                 ' maxH does not yet include this character, because it belongs to the next line.
                 TW_GD(lineNo).Height = maxH
                 TW_GD(lineNo).Width = lineW - charW
@@ -1631,7 +1652,7 @@ ErrHandler:
             ' to Ri1 is then removed.
             If lineW = 0 Then
                 result = X
-                MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength - 1
+                MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength - If(MainForm.Ri1.Text.EndsWith(vbCrLf), 2, 1)
                 MainForm.Ri1.SelectionLength = 2
                 MainForm.Ri1.SelectedText = ""
             Else

@@ -1,0 +1,123 @@
+Imports System.IO
+Imports Xunit
+
+Public Class ContentTests
+
+    ' Screen 1 through TR1 > New, with the given layout radio button of FXForm, OK.
+    Friend Shared Sub NewLayout(ByVal Main As newstm32.MainForm, ByVal Layout As String)
+        Mouse.Press(Main.TR1, "OnMouseUp")
+        Main.ToolNew1.PerformClick()
+        Dim FX = newstm32.My.MyProject.Forms.FXForm
+        CType(FX.GetType().GetField("_" & Layout, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(FX), RadioButton).Checked = True
+        FX.Button2.PerformClick()
+        If FX.Visible Then FX.Button2.PerformClick()
+    End Sub
+
+    Friend Shared Function MakeImage(ByVal Name As String, ByVal Format As Drawing.Imaging.ImageFormat) As String
+        Dim FilePath As String = Path.Combine(Path.GetTempPath(), Name)
+        Using Bmp As New Bitmap(16, 8)
+            Bmp.Save(FilePath, Format)
+        End Using
+        Return FilePath
+    End Function
+
+    <Fact>
+    Public Sub TextIsWrittenAndBlankTextClearsIt()
+        Dim Main = UiThread.StartMain(Nothing)
+        UiThread.Run(Sub()
+                         NewLayout(Main, "Ra1")
+                         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
+                         Main.WRTF1.PerformClick()
+                         Dim R = newstm32.My.MyProject.Forms.RTFForm
+                         R.RichTextBox1.Text = "Hello"
+                         R.ComeText1.PerformClick()
+                         R.RadS1.Checked = True
+                         R.Button1.PerformClick()
+                         Assert.False(R.Visible)
+                         Dim Record = Main.RTF_FX1.Text
+                         ' content set, type 4 (text), alignment 1 (centre)
+                         Assert.Equal("141", Mid(Record, 14, 2) & Mid(Record, 22, 1))
+                         ' alignment, X and Y offset indexes, multi line, size index, colour, upright
+                         Assert.Matches("^\[TWR0\]1\d{4}1\d{2}\d0\[RFONT\].*\[RFONT\]\[TWR\]\{\\rtf.*Hello.*\[TWR\]\[TWR0\]$", Mid(Record, 36).Replace(vbLf, ""))
+                         Assert.Contains("[FX001]" & Record & "[FX001]", Main.RTF1.Text)
+                         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
+                         Main.WRTF1.PerformClick()
+                         R.RichTextBox1.Text = " "
+                         R.Button1.PerformClick()
+                         Assert.Equal("110000006432000000303001011", Mid(Main.RTF_FX1.Text, 1, 27))
+                         Assert.Equal(35, Main.RTF_FX1.TextLength)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClockIsWrittenAndItsColourSurvivesReload()
+        Dim Main = UiThread.StartMain(Nothing)
+        UiThread.Run(Sub()
+                         NewLayout(Main, "Ra1")
+                         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
+                         Main.TimeTool.PerformClick()
+                         Dim T = newstm32.My.MyProject.Forms.TimeForm
+                         T.Font1.SelectedIndex = 0
+                         T.Color1.SelectedIndex = 2
+                         T.Button4.PerformClick()
+                         ' content type 1 (clock), action 00, speed 03; font 00, colour 02
+                         Assert.Equal("010003", Mid(Main.RTF_FX1.Text, 14, 6))
+                         Assert.Equal("[TIM0]0002000[TIM0]", Mid(Main.RTF_FX1.Text, 36))
+                         Dim Saved As String = Path.Combine(Path.GetTempPath(), "clock.YKLED")
+                         File.Delete(Saved)
+                         Dialogs.Answer(DialogResult.OK, Saved)
+                         Main.asSaveFile1.PerformClick()
+                         Dialogs.Answer(DialogResult.Yes)
+                         Main.NewFile1.PerformClick()
+                         Dialogs.Answer(DialogResult.OK, Saved)
+                         Main.OpenFile1.PerformClick()
+                         Dim Shown As Bitmap = Main.Pic11.Image
+                         Dim Pixels = From i In Enumerable.Range(0, Shown.Width * Shown.Height) Select Shown.GetPixel(i Mod Shown.Width, i \ Shown.Width)
+                         Assert.Contains(Pixels, Function(p) p.A > 0 AndAlso p.G > 200 AndAlso p.R < 60)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PicturesAreAddedOrderedDeletedAndWritten()
+        Dim Main = UiThread.StartMain(Nothing)
+        Dim A = MakeImage("a.png", Drawing.Imaging.ImageFormat.Png)
+        Dim B = MakeImage("b.png", Drawing.Imaging.ImageFormat.Png)
+        Dim C = MakeImage("c.png", Drawing.Imaging.ImageFormat.Png)
+        UiThread.Run(Sub()
+                         NewLayout(Main, "Ra1")
+                         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
+                         Main.PICTool1.PerformClick()
+                         Dim P = newstm32.My.MyProject.Forms.PicForm
+                         For Each Picture In {A, B, C}
+                             Dialogs.Answer(DialogResult.OK, Picture)
+                             P.Button1.PerformClick()
+                         Next
+                         P.ListBox1.SelectedIndex = 1
+                         P.Button3.PerformClick()
+                         P.ListBox1.SelectedIndex = 2
+                         P.Button2.PerformClick()
+                         P.Button5.PerformClick()
+                         Assert.Equal("15", Mid(Main.RTF_FX1.Text, 14, 2))
+                         Assert.Equal("[PIC0]002[PICX0]" & B & "[PICX0][PICX1]" & A & "[PICX1][PIC0]", Mid(Main.RTF_FX1.Text, 36))
+                         Assert.NotNull(Main.Pic11.Image)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GifIsWrittenAndShown()
+        Dim Main = UiThread.StartMain(Nothing)
+        Dim G = MakeImage("g.gif", Drawing.Imaging.ImageFormat.Gif)
+        UiThread.Run(Sub()
+                         NewLayout(Main, "Ra1")
+                         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
+                         Main.GIFTool.PerformClick()
+                         Dim F = newstm32.My.MyProject.Forms.GifForm
+                         Dialogs.Answer(DialogResult.OK, G)
+                         F.Button1.PerformClick()
+                         F.Button5.PerformClick()
+                         Assert.Equal("16", Mid(Main.RTF_FX1.Text, 14, 2))
+                         Assert.Equal("[GIF0]0[GIF]" & G & "[GIF][GIF0]", Mid(Main.RTF_FX1.Text, 36))
+                         Assert.NotNull(Main.Pic11.Image)
+                     End Sub)
+    End Sub
+End Class

@@ -1,0 +1,61 @@
+Imports Xunit
+
+Public Class LayoutTests
+
+    <Fact>
+    Public Sub EachLayoutWritesItsPartitionRecords()
+        Dim Main = UiThread.StartMain(Nothing)
+        ' Partition count, layout, x0, y0, x1, y1 of each record on a 64 x 32 sign.
+        Dim Expected As New Dictionary(Of String, String()) From {
+            {"Ra1", {"110000006432"}},
+            {"Ra2", {"220000003232", "220320006432"}},
+            {"Ra3", {"230000006416", "230001606432"}},
+            {"Ra6", {"360000003232", "360320006416", "360321606432"}},
+            {"Ra7", {"370000003216", "370001603232", "370320006432"}}}
+        UiThread.Run(Sub()
+                         For Each Choice In Expected
+                             ContentTests.NewLayout(Main, Choice.Key)
+                             Dim Records = {Main.RTF_FX1.Text, Main.RTF_FX2.Text, Main.RTF_FX3.Text}
+                             For i = 0 To 2
+                                 If i < Choice.Value.Length Then
+                                     Assert.Equal(Choice.Value(i) & "10001030300101100000000", Records(i))
+                                 Else
+                                     Assert.Equal("", Records(i))
+                                 End If
+                             Next
+                             Assert.Equal(Choice.Value.Length > 1, Main.Pic12.Visible)
+                             Mouse.Press(Main.TR1, "OnMouseUp")
+                             Dialogs.Answer(DialogResult.Yes)
+                             Main.Del1.PerformClick()
+                         Next
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BoundaryMovesOnPageTwoAndSetKeepsContent()
+        Dim Main = UiThread.StartMain(Nothing)
+        UiThread.Run(Sub()
+                         Mouse.Press(Main.TR1, "OnMouseUp")
+                         Main.ToolNew1.PerformClick()
+                         Dim FX = newstm32.My.MyProject.Forms.FXForm
+                         FX.Ra2.Checked = True
+                         FX.Button2.PerformClick()
+                         FX.TraX.Value = 40
+                         FX.Button2.PerformClick()
+                         Assert.StartsWith("220000004032", Main.RTF_FX1.Text)
+                         Assert.StartsWith("220400006432", Main.RTF_FX2.Text)
+                         Mouse.Press(Main.Pic12, "OnMouseDown", MouseButtons.Right)
+                         Main.TimeTool.PerformClick()
+                         newstm32.My.MyProject.Forms.TimeForm.Button4.PerformClick()
+                         Mouse.Press(Main.TR1, "OnMouseUp")
+                         Assert.False(Main.ToolNew1.Enabled)
+                         Main.SetTool1.PerformClick()
+                         FX.TraX.Value = 24
+                         FX.Button2.PerformClick()
+                         Assert.StartsWith("220000002432", Main.RTF_FX1.Text)
+                         Assert.StartsWith("220240006432", Main.RTF_FX2.Text)
+                         Assert.Contains("[TIM0]0100000[TIM0]", Main.RTF_FX2.Text)
+                         Assert.Contains("[FX002]" & Main.RTF_FX2.Text & "[FX002]", Main.RTF1.Text)
+                     End Sub)
+    End Sub
+End Class
