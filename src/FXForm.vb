@@ -381,8 +381,8 @@ Partial Public Class FXForm
         Me.Button3.Text = "Cancel"
         Me.Button3.UseVisualStyleBackColor = True
         'FXForm
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = System.Drawing.Color.SteelBlue
         Me.ClientSize = New System.Drawing.Size(819, 285)
         Me.Controls.Add(Me.Button3)
