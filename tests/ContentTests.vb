@@ -32,13 +32,14 @@ Public Class ContentTests
                          R.RichTextBox1.Text = "Hello"
                          R.ComeText1.PerformClick()
                          R.RadS1.Checked = True
+                         R.Font1.SelectedIndex = 0
                          R.Button1.PerformClick()
                          Assert.False(R.Visible)
                          Dim Record = Main.RTF_FX1.Text
                          ' content set, type 4 (text), alignment 1 (centre)
                          Assert.Equal("141", Mid(Record, 14, 2) & Mid(Record, 22, 1))
                          ' alignment, X and Y offset indexes, multi line, size index, colour, upright
-                         Assert.Matches("^\[TWR0\]1\d{4}1\d{2}\d0\[RFONT\].*\[RFONT\]\[TWR\]\{\\rtf.*Hello.*\[TWR\]\[TWR0\]$", Mid(Record, 36).Replace(vbLf, ""))
+                         Assert.Matches("^\[TWR0\]1\d{4}1\d{2}\d0\[RFONT\]" & Text.RegularExpressions.Regex.Escape(R.Font1.Text) & "\[RFONT\]\[TWR\]\{\\rtf.*Hello.*\[TWR\]\[TWR0\]$", Mid(Record, 36).Replace(vbLf, ""))
                          Assert.Contains("[FX001]" & Record & "[FX001]", Main.RTF1.Text)
                          Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
                          Main.WRTF1.PerformClick()

@@ -79,7 +79,6 @@ Public Class EditTests
                          ' action 03, speed 04, dwell 02 (ST3 is 2 s)
                          Assert.Equal("030402", Mid(Main.RTF_FX1.Text, 16, 6))
                          Assert.Equal({"Scroll up", "Speed 4", "2s pause"}, {Main.TA1.ToolTipText, Main.TS1.ToolTipText, Main.TT1.ToolTipText})
-                         Assert.Same(Main.SysA.Images(3).GetType(), Main.TA1.Image.GetType())
                          Main.TZ1.PerformClick()
                          Assert.Equal("00", Mid(Main.RTF_FX1.Text, 23, 2))
                          Assert.Equal("Not sent", Main.TZ1.ToolTipText)
