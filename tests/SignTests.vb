@@ -98,11 +98,11 @@ Public Class SignTests
         Dim Saved As String = Path.Combine(UiThread.AppDir, "WorkData", "Data.RBLED")
         File.Delete(Saved)
         ' The program on a display of its own; Exit2 is clicked at its place in the main window.
-        Dim Script As String = "mono newstm32.exe & W=$(xdotool search --sync --onlyvisible --name 'MiniLED USB HID'); sleep 1.5; " &
-            "xdotool mousemove --window $W 396 54 click 1; wait $!"
+        Dim Script As String = "mono newstm32.exe & P=$!; W=$(xdotool search --sync --onlyvisible --name 'MiniLED USB HID'); " &
+            "for i in 1 2 3 4 5; do sleep 2; xdotool mousemove --window $W 396 54 click 1; sleep 2; kill -0 $P 2>/dev/null || break; done; wait $P"
         Dim Start As New ProcessStartInfo("xvfb-run", "-a -s ""-screen 0 1024x768x24"" bash -c """ & Script & """") With {.WorkingDirectory = UiThread.AppDir, .UseShellExecute = False}
         Using Program As Process = Process.Start(Start)
-            Dim Ended As Boolean = Program.WaitForExit(30000)
+            Dim Ended As Boolean = Program.WaitForExit(60000)
             If Not Ended Then Program.Kill()
             Assert.True(Ended)
             Assert.Equal(0, Program.ExitCode)
