@@ -51,13 +51,18 @@ Public NotInheritable Class UiThread
         Run(Sub()
                 CloseMain()
                 newstm32.Module1.SySpath = Path.Combine(AppDir, "System.ini")
-                File.WriteAllText(newstm32.Module1.SySpath, "[System]" & vbLf & "Language=English" & vbLf & "YL_Ture=1" & vbLf & "YL_FD=0" & vbLf & "Form2=0" & vbLf & "JMGFile_path=" & vbLf)
-                Directory.CreateDirectory(Path.Combine(AppDir, "WorkData"))
-                Dim Saved As String = Path.Combine(AppDir, "WorkData", "Data.RBLED")
-                If SavedProgram Is Nothing Then File.Delete(Saved) Else File.WriteAllText(Saved, SavedProgram)
+                ResetFiles(SavedProgram)
             End Sub)
         Return RestartMain()
     End Function
+
+    ' A fresh System.ini (English) and WorkData\Data.RBLED as given (Nothing: none).
+    Public Shared Sub ResetFiles(ByVal SavedProgram As String)
+        File.WriteAllText(Path.Combine(AppDir, "System.ini"), "[System]" & vbLf & "Language=English" & vbLf & "YL_Ture=1" & vbLf & "YL_FD=0" & vbLf & "Form2=0" & vbLf & "JMGFile_path=" & vbLf)
+        Directory.CreateDirectory(Path.Combine(AppDir, "WorkData"))
+        Dim Saved As String = Path.Combine(AppDir, "WorkData", "Data.RBLED")
+        If SavedProgram Is Nothing Then File.Delete(Saved) Else File.WriteAllText(Saved, SavedProgram)
+    End Sub
 
     ' Closes the main window (it saves its program as on exit) and starts it again.
     Public Shared Function RestartMain() As newstm32.MainForm
