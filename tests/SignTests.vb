@@ -98,8 +98,9 @@ Public Class SignTests
         UiThread.ResetFiles(Nothing)
         Dim Saved As String = Path.Combine(UiThread.AppDir, "WorkData", "Data.RBLED")
         ' The program on a display of its own; Exit2 is clicked at its place in the main window.
-        Dim Script As String = "mono newstm32.exe > /dev/null 2>&1 & P=$!; W=$(xdotool search --sync --onlyvisible --name 'MiniLED USB HID'); " &
-            "for i in 1 2 3 4 5; do sleep 2; xdotool mousemove --window $W 396 54 click 1; sleep 2; kill -0 $P 2>/dev/null || break; done; wait $P"
+        Dim Script As String = "mono newstm32.exe > /dev/null 2>&1 & P=$!; xdotool search --sync --onlyvisible --name 'MiniLED USB HID' > /dev/null; " &
+            "for i in 1 2 3 4 5; do sleep 2; W=$(xdotool search --onlyvisible --name 'MiniLED USB HID' | tail -1); " &
+            "xdotool mousemove --window $W 396 54 click 1; sleep 2; kill -0 $P 2>/dev/null || break; done; wait $P"
         Dim Start As New ProcessStartInfo("xvfb-run", "-a -s ""-screen 0 1024x768x24"" bash -c """ & Script & """") With {.WorkingDirectory = UiThread.AppDir, .UseShellExecute = False}
         Using Program As Process = Process.Start(Start)
             Dim Ended As Boolean = Program.WaitForExit(60000)
