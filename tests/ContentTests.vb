@@ -13,6 +13,14 @@ Public Class ContentTests
         If FX.Visible Then FX.Button2.PerformClick()
     End Sub
 
+    ' A GIF in the partition, through its right-click menu and GifForm's OK.
+    Friend Shared Sub PutGif(ByVal Main As newstm32.MainForm, ByVal Partition As PictureBox, ByVal Name As String)
+        Mouse.Press(Partition, "OnMouseDown", MouseButtons.Right)
+        Main.GIFTool.PerformClick()
+        newstm32.My.MyProject.Forms.GifForm.TextBox1.Text = MakeImage(Name, Drawing.Imaging.ImageFormat.Gif)
+        newstm32.My.MyProject.Forms.GifForm.Button5.PerformClick()
+    End Sub
+
     Friend Shared Function MakeImage(ByVal Name As String, ByVal Format As Drawing.Imaging.ImageFormat) As String
         Dim FilePath As String = Path.Combine(Path.GetTempPath(), Name)
         Using Bmp As New Bitmap(16, 8)

@@ -6,14 +6,11 @@ Public Class EditTests
     <Fact>
     Public Sub ClearPartitionContentAfterConfirm()
         Dim Main = UiThread.StartMain(Nothing)
-        Dim G = ContentTests.MakeImage("c.gif", Drawing.Imaging.ImageFormat.Gif)
         UiThread.Run(Sub()
                          ContentTests.NewLayout(Main, "Ra1")
                          Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
                          Assert.False(Main.DelTool4.Enabled)
-                         Main.GIFTool.PerformClick()
-                         newstm32.My.MyProject.Forms.GifForm.TextBox1.Text = G
-                         newstm32.My.MyProject.Forms.GifForm.Button5.PerformClick()
+                         ContentTests.PutGif(Main, Main.Pic11, "c.gif")
                          Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
                          Assert.True(Main.DelTool4.Enabled)
                          Dialogs.Answer(DialogResult.No)

@@ -7,7 +7,6 @@ Public Class FileTests
     Friend Shared Sub BuildProgram(ByVal Main As newstm32.MainForm)
         Dim A = ContentTests.MakeImage("a.png", Drawing.Imaging.ImageFormat.Png)
         Dim B = ContentTests.MakeImage("b.png", Drawing.Imaging.ImageFormat.Png)
-        Dim G = ContentTests.MakeImage("g.gif", Drawing.Imaging.ImageFormat.Gif)
         ContentTests.NewLayout(Main, "Ra6")
         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
         Main.WRTF1.PerformClick()
@@ -28,10 +27,7 @@ Public Class FileTests
         Main.ToolNew1.PerformClick()
         newstm32.My.MyProject.Forms.FXForm.Ra1.Checked = True
         newstm32.My.MyProject.Forms.FXForm.Button2.PerformClick()
-        Mouse.Press(Main.Pic21, "OnMouseDown", MouseButtons.Right)
-        Main.GIFTool.PerformClick()
-        newstm32.My.MyProject.Forms.GifForm.TextBox1.Text = G
-        newstm32.My.MyProject.Forms.GifForm.Button5.PerformClick()
+        ContentTests.PutGif(Main, Main.Pic21, "g.gif")
     End Sub
 
     Private Shared Function NewPath(ByVal Name As String) As String

@@ -76,13 +76,9 @@ Public Class SignTests
     <Fact>
     Public Sub HoverPreviewEnlargesThePartitionImage()
         Dim Main = UiThread.StartMain(Nothing)
-        Dim G = ContentTests.MakeImage("hover.gif", Drawing.Imaging.ImageFormat.Gif)
         UiThread.Run(Sub()
                          ContentTests.NewLayout(Main, "Ra1")
-                         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
-                         Main.GIFTool.PerformClick()
-                         newstm32.My.MyProject.Forms.GifForm.TextBox1.Text = G
-                         newstm32.My.MyProject.Forms.GifForm.Button5.PerformClick()
+                         ContentTests.PutGif(Main, Main.Pic11, "hover.gif")
                          Main.STYL3.PerformClick()
                          Mouse.Press(Main.Pic11, "OnMouseMove", MouseButtons.None)
                          Dim Preview = newstm32.My.MyProject.Forms.FXYL1
