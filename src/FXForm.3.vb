@@ -76,8 +76,9 @@ Partial Public Class FXForm
             Me.Pan1.Hide()
             Me.Pan2.Show()
             ' ini_FX is False only while Radi1 is being checked from code here, and True again
-            ' right after.
+            ' right after. Unchecking it first makes CheckedChanged set page 2 up for this layout.
             ini_FX = False
+            Me.Radi1.Checked = False
             Me.Radi1.Checked = True
             ini_FX = True
             Me.Label1.Enabled = False

@@ -210,12 +210,12 @@ Partial Public Class FXForm
                 If FX_Now = 3 Or FX_Now = 7 Then
                     FX_Size(3) = Convert.ToInt16(TraY.Value)
                     FX_Size(5) = Convert.ToInt16(TraY.Value)
-                ElseIf FX_Now = 5 Then
+                ElseIf FX_Now = 5 Or FX_Now = 6 Then
                     FX_Size(7) = Convert.ToInt16(TraY.Value)
                     FX_Size(9) = Convert.ToInt16(TraY.Value)
                 End If
             ElseIf Radi3.Checked Then
-                If FX_Now = 5 Then
+                If FX_Now = 5 Or FX_Now = 6 Then
                     FX_Size(7) = Convert.ToInt16(TraY.Value)
                     FX_Size(9) = Convert.ToInt16(TraY.Value)
                 End If

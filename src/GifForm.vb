@@ -108,7 +108,7 @@ Public Class GifForm
         Dim openFileDialog As OpenFileDialog = New OpenFileDialog()
 
         With openFileDialog
-            .Filter = "Gif files (*.Gif)|*.Gif"
+            .Filter = "Gif files (*.Gif)|*.Gif;*.gif;*.GIF"
             .FilterIndex = 1
 
             .Title = GetINI("Botext", "TIPSTEXT6", "", LanguageFile)

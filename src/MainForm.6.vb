@@ -410,7 +410,8 @@ Partial Public Class MainForm
 			If Mid(ss1, 51, 1) = "1" Then RTFForm.ChSF1.Checked = True Else RTFForm.ChSF1.Checked = False
 			RTFForm.Find_Font(RTF_Find(ss1, "[RFONT]"))
 			
-			RTFForm.RichTextBox1.Rtf = Str_Len
+			' Mono's RTF ends the last line with \par, which it reads back as one more line.
+			RTFForm.RichTextBox1.Rtf = Str_Len.Replace("\par" & vbLf & "}", "}")
 			
 		Else
 			RTFForm.RichTextBox1.Text = ""

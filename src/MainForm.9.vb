@@ -122,6 +122,7 @@ Partial Public Class MainForm
             Next i        '补足
         End If
         Str_All2 = Str_All2 + ZF_Str
+        ZF_Str = ""
         ' Zeros are appended when the body length is not a multiple of 128 hex characters (64
         ' bytes). The packet loop sends only whole 128-character packets.
         If Str_BC16_Sum.Length Mod 128 <> 0 Then

@@ -1424,7 +1424,7 @@ ErrHandler:
             fnt = RTF1.SelectionFont
             sizeD = TextRenderer.MeasureText(measureGr, "D", fnt)
             sizeDC = TextRenderer.MeasureText(measureGr, "D" & ch, fnt)
-            If Asc(RTF1.SelectedText) = 10 Then
+            If ch = "" OrElse Asc(ch) = 10 Then
                 MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength
                 MainForm.Ri1.SelectionLength = 1
                 MainForm.Ri1.SelectedText = vbCrLf
@@ -1480,7 +1480,7 @@ ErrHandler:
             fnt = RTF1.SelectionFont
             sizeD = TextRenderer.MeasureText(measureGr, "D", fnt)
             sizeDC = TextRenderer.MeasureText(measureGr, "D" & ch, fnt)
-            If Asc(RTF1.SelectedText) = 10 Then
+            If ch = "" OrElse Asc(ch) = 10 Then
                 MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength
                 MainForm.Ri1.SelectionLength = 1
                 MainForm.Ri1.SelectedText = vbCrLf
@@ -1603,7 +1603,7 @@ ErrHandler:
             ' Line height is taken from "D" in the character's font, so it follows the font size
             ' rather than the glyph.
             charH = sizeD.Height
-            If Asc(RTF1.SelectedText) = 10 Then
+            If ch = "" OrElse Asc(ch) = 10 Then
                 MainForm.Ri1.SelectionStart = MainForm.Ri1.TextLength
                 MainForm.Ri1.SelectionLength = 1
                 MainForm.Ri1.SelectedText = vbCrLf

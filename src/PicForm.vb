@@ -101,6 +101,7 @@ Public Class PicForm
                 ' entries than the stored count.
                 If Tu_Temp <> "" And Dir(Tu_Temp) <> "" Then
                     ListBox1.Items.Add(Tu_Temp)
+                    Tu_Yu_ADD(1)
                 End If
             Next
         Else
@@ -118,7 +119,7 @@ Public Class PicForm
         '图像(*.BMP;*.JPG;*.JPEG;*.PNG)|*.BMP;*.JPG;*.JPEG;*.PNG
         Timer1.Enabled = False
         With A1
-            .Filter = "Image(*.BMP;*.JPG;*.JPEG;*.PNG)|*.BMP;*.JPG;*.JPEG;*.PNG"
+            .Filter = "Image(*.BMP;*.JPG;*.JPEG;*.PNG)|*.BMP;*.JPG;*.JPEG;*.PNG;*.bmp;*.jpg;*.jpeg;*.png"
             .FilterIndex = 1			'filterindex属性用于设置或获取文件类型过滤器的索引，默认值是1，即第一个过滤器	
             .Title = GetINI("Botext", "TIPSTEXT6", "", LanguageFile)
             .Multiselect = True		'multiselect属性多选

@@ -504,6 +504,7 @@ l0:
                 RichTextBox1.SelectionAlignment = HorizontalAlignment.Center
                 RichTextBox1.SelectionStart = RichTextBox1.TextLength
             Else
+                ComeText1.Checked = False
                 LED_DQ_LS = 0
                 RichTextBox1.SelectAll()
                 RichTextBox1.SelectionAlignment = HorizontalAlignment.Left
@@ -523,6 +524,7 @@ l0:
                 RichTextBox1.SelectionAlignment = HorizontalAlignment.Right
                 RichTextBox1.SelectionStart = RichTextBox1.TextLength
             Else
+                RiText1.Checked = False
                 LED_DQ_LS = 0
                 RichTextBox1.SelectAll()
                 RichTextBox1.SelectionAlignment = HorizontalAlignment.Left

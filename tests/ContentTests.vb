@@ -29,15 +29,21 @@ Public Class ContentTests
         Return FilePath
     End Function
 
+    ' The text editor of Pic11, through its right-click menu.
+    Private Shared Function OpenText(ByVal Main As newstm32.MainForm) As newstm32.RTFForm
+        Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
+        Main.WRTF1.PerformClick()
+        Return newstm32.My.MyProject.Forms.RTFForm
+    End Function
+
     <Fact>
-    Public Sub TextIsWrittenAndBlankTextClearsIt()
+    Public Sub TextIsWrittenKeepsItsLinesAndBlankTextClearsIt()
         Dim Main = UiThread.StartMain(Nothing)
         UiThread.Run(Sub()
                          NewLayout(Main, "Ra1")
-                         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
-                         Main.WRTF1.PerformClick()
-                         Dim R = newstm32.My.MyProject.Forms.RTFForm
-                         R.RichTextBox1.Text = "Hello"
+                         Dim R = OpenText(Main)
+                         ' Two lines and a trailing Enter, as typed.
+                         R.RichTextBox1.Text = "AB" & vbLf & "CD" & vbLf
                          R.ComeText1.PerformClick()
                          R.RadS1.Checked = True
                          R.Font1.SelectedIndex = 0
@@ -47,10 +53,19 @@ Public Class ContentTests
                          ' content set, type 4 (text), alignment 1 (centre)
                          Assert.Equal("141", Mid(Record, 14, 2) & Mid(Record, 22, 1))
                          ' alignment, X and Y offset indexes, multi line, size index, colour, upright
-                         Assert.Matches("^\[TWR0\]1\d{4}1\d{2}\d0\[RFONT\]" & Text.RegularExpressions.Regex.Escape(R.Font1.Text) & "\[RFONT\]\[TWR\]\{\\rtf.*Hello.*\[TWR\]\[TWR0\]$", Mid(Record, 36).Replace(vbLf, ""))
+                         Assert.Matches("^\[TWR0\]1\d{4}1\d{2}\d0\[RFONT\]" & Text.RegularExpressions.Regex.Escape(R.Font1.Text) & "\[RFONT\]\[TWR\]\{\\rtf.*AB.*CD.*\[TWR\]\[TWR0\]$", Mid(Record, 36).Replace(vbLf, ""))
                          Assert.Contains("[FX001]" & Record & "[FX001]", Main.RTF1.Text)
-                         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
-                         Main.WRTF1.PerformClick()
+                         ' Each edit reopens the stored text as typed; centre clicked again is off.
+                         For Each Centre In {True, False}
+                             R = OpenText(Main)
+                             Assert.Equal("AB" & vbLf & "CD" & vbLf, R.RichTextBox1.Text)
+                             Assert.Equal(Centre, R.ComeText1.Checked)
+                             If Centre Then R.ComeText1.PerformClick()
+                             R.Button1.PerformClick()
+                         Next
+                         Assert.Equal("0", Mid(Main.RTF_FX1.Text, 22, 1))
+                         Assert.StartsWith("[TWR0]0", Mid(Main.RTF_FX1.Text, 36))
+                         R = OpenText(Main)
                          R.RichTextBox1.Text = " "
                          R.Button1.PerformClick()
                          Assert.Equal("110000006432000000303001011", Mid(Main.RTF_FX1.Text, 1, 27))
@@ -101,6 +116,7 @@ Public Class ContentTests
                              Dialogs.Answer(DialogResult.OK, Picture)
                              P.Button1.PerformClick()
                          Next
+                         Assert.Contains("a.png", Dialogs.Listed)
                          P.ListBox1.SelectedIndex = 1
                          P.Button3.PerformClick()
                          P.ListBox1.SelectedIndex = 2
@@ -109,6 +125,15 @@ Public Class ContentTests
                          Assert.Equal("15", Mid(Main.RTF_FX1.Text, 14, 2))
                          Assert.Equal("[PIC0]002[PICX0]" & B & "[PICX0][PICX1]" & A & "[PICX1][PIC0]", Mid(Main.RTF_FX1.Text, 36))
                          Assert.NotNull(Main.Pic11.Image)
+                         ' Reopened, the two stored pictures are charged (0.5K each on 64 x 32).
+                         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
+                         Main.PICTool1.PerformClick()
+                         P = newstm32.My.MyProject.Forms.PicForm
+                         Assert.Equal("Free space:119K", P.Label1.Text)
+                         P.ListBox1.SelectedIndex = 0
+                         P.Button2.PerformClick()
+                         Assert.Equal("Free space:119.5K", P.Label1.Text)
+                         P.Close()
                      End Sub)
     End Sub
 
@@ -123,6 +148,7 @@ Public Class ContentTests
                          Dim F = newstm32.My.MyProject.Forms.GifForm
                          Dialogs.Answer(DialogResult.OK, G)
                          F.Button1.PerformClick()
+                         Assert.Contains("g.gif", Dialogs.Listed)
                          F.Button5.PerformClick()
                          Assert.Equal("16", Mid(Main.RTF_FX1.Text, 14, 2))
                          Assert.Equal("[GIF0]0[GIF]" & G & "[GIF][GIF0]", Mid(Main.RTF_FX1.Text, 36))

@@ -90,13 +90,13 @@ Public Class EditTests
     Public Sub PreviewSettingIsWritten()
         Dim Main = UiThread.StartMain(Nothing)
         UiThread.Run(Sub()
+                         Main.STYL1.PerformClick()
+                         Assert.Contains("YL_Ture=0", File.ReadAllText(newstm32.Module1.SySpath))
                          Main.STYL4.PerformClick()
                          Dim Settings = File.ReadAllText(newstm32.Module1.SySpath)
                          Assert.Contains("YL_Ture=1", Settings)
                          Assert.Contains("YL_FD=2", Settings)
-                         Main.STYL1.PerformClick()
-                         Assert.Contains("YL_Ture=0", File.ReadAllText(newstm32.Module1.SySpath))
-                         Assert.True(Main.STYL1.Checked And Not Main.STYL4.Checked)
+                         Assert.True(Main.STYL4.Checked And Not Main.STYL1.Checked)
                      End Sub)
     End Sub
 

@@ -64,8 +64,10 @@ Public Class FileTests
                          Main.asSaveFile1.PerformClick()
                          Dialogs.Answer(DialogResult.OK, Second)
                          Main.asSaveFile1.PerformClick()
+                         ' Screen 1 deleted, and Second stays the remembered path until Open.
+                         Mouse.Press(Main.TR1, "OnMouseUp")
                          Dialogs.Answer(DialogResult.Yes)
-                         Main.NewFile1.PerformClick()
+                         Main.Del1.PerformClick()
                          Dialogs.Answer(DialogResult.OK, First)
                          Main.OpenFile1.PerformClick()
                          Assert.Equal(Program, Main.RTF1.Text.Replace(vbCr, "").Replace(vbLf, ""))

@@ -38,8 +38,13 @@ Public Class LayoutTests
                          Mouse.Press(Main.TR1, "OnMouseUp")
                          Main.ToolNew1.PerformClick()
                          Dim FX = newstm32.My.MyProject.Forms.FXForm
+                         ' Page 2 of layout 3 (X fixed), Back, then layout 2, whose X moves.
+                         FX.Ra3.Checked = True
+                         FX.Button2.PerformClick()
+                         FX.Button1.PerformClick()
                          FX.Ra2.Checked = True
                          FX.Button2.PerformClick()
+                         Assert.True(FX.TraX.Enabled)
                          FX.TraX.Value = 40
                          FX.Button2.PerformClick()
                          Assert.StartsWith("220000004032", Main.RTF_FX1.Text)
@@ -50,12 +55,29 @@ Public Class LayoutTests
                          Mouse.Press(Main.TR1, "OnMouseUp")
                          Assert.False(Main.ToolNew1.Enabled)
                          Main.SetTool1.PerformClick()
+                         FX = newstm32.My.MyProject.Forms.FXForm
                          FX.TraX.Value = 24
                          FX.Button2.PerformClick()
                          Assert.StartsWith("220000002432", Main.RTF_FX1.Text)
                          Assert.StartsWith("220240006432", Main.RTF_FX2.Text)
                          Assert.Contains("[TIM0]0100000[TIM0]", Main.RTF_FX2.Text)
                          Assert.Contains("[FX002]" & Main.RTF_FX2.Text & "[FX002]", Main.RTF1.Text)
+                         ' Layout 6: Y from partition II or III moves the boundary between them.
+                         Mouse.Press(Main.TR2, "OnMouseUp")
+                         Main.ToolNew1.PerformClick()
+                         FX = newstm32.My.MyProject.Forms.FXForm
+                         FX.Ra6.Checked = True
+                         FX.Button2.PerformClick()
+                         FX.Radi2.Checked = True
+                         FX.TraY.Value = 12
+                         Assert.Equal("X:32,Y:12", FX.Lab2.Text)
+                         FX.Radi3.Checked = True
+                         Assert.Equal(12, FX.TraY.Value)
+                         FX.TraY.Value = 20
+                         Assert.Equal("X:32,Y:20", FX.Lab2.Text)
+                         FX.Button2.PerformClick()
+                         Assert.StartsWith("360320006420", Main.RTF_FX2.Text)
+                         Assert.StartsWith("360322006432", Main.RTF_FX3.Text)
                      End Sub)
     End Sub
 End Class

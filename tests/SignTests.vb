@@ -42,6 +42,10 @@ Public Class SignTests
                          End Sub)
             Environment.SetEnvironmentVariable("LEDSIGN", Nothing)
             UiThread.Run(Sub()
+                             ' No screens: the page table alone is not sent.
+                             Main.SendLEDTool.PerformClick()
+                             Assert.Equal("Nothing to send", Main.ZktextTool.Text)
+                             Assert.False(File.Exists(Received))
                              FileTests.BuildProgram(Main)
                              Main.SendLEDTool.PerformClick()
                              Dim Packets As Integer = Main.SendRTF.TextLength \ 128

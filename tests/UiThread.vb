@@ -93,23 +93,36 @@ End Module
 
 ''' <summary>
 ''' Answers the next modal dialog as a user would: a message box with a button (Yes, OK, No), a
-''' file dialog with a file name typed in and its Open/Save button pressed.
+''' file dialog with the file name typed in and its Open/Save button pressed; an Open dialog is
+''' first taken to the file's folder, and the names it lists there go to Listed.
 ''' </summary>
 Public Module Dialogs
+    Public ReadOnly Listed As New List(Of String)
+
     Public Sub Answer(ByVal Result As DialogResult, Optional ByVal FileName As String = Nothing)
         Dim Ticker As New Windows.Forms.Timer With {.Interval = 200}
+        Dim InFolder As Boolean = False
         AddHandler Ticker.Tick, Sub()
                                     Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
                                     If Dialog Is Nothing Then Return
-                                    Ticker.Stop()
-                                    Ticker.Dispose()
                                     If FileName Is Nothing Then
+                                        Ticker.Dispose()
                                         Dialog.DialogResult = Result
-                                    Else
-                                        Dim Controls = All(Dialog)
-                                        Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
-                                        Controls.OfType(Of Button)().First(Function(b) b.Text.Contains("Open") Or b.Text.Contains("Save")).PerformClick()
+                                        Return
                                     End If
+                                    Dim Controls = All(Dialog)
+                                    Dim Name = Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                    Dim Accept = Controls.OfType(Of Button)().First(Function(b) b.Text.Contains("Open") Or b.Text.Contains("Save"))
+                                    If InFolder Or Not Accept.Text.Contains("Open") Then
+                                        Ticker.Dispose()
+                                        Listed.Clear()
+                                        Listed.AddRange(From Item In Controls.OfType(Of ListView)().First().Items.Cast(Of ListViewItem)() Select Item.Text)
+                                        Name.Text = FileName
+                                    Else
+                                        InFolder = True
+                                        Name.Text = IO.Path.GetDirectoryName(FileName)
+                                    End If
+                                    Accept.PerformClick()
                                 End Sub
         Ticker.Start()
     End Sub
