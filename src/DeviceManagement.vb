@@ -84,7 +84,7 @@ Public Class DeviceManagement
 
     ''' <summary>
     ''' Fills devicePathName with the path of every present device that has an interface of
-    ''' class myGuid, from index 0 on; the array grows if there are more devices than entries.
+    ''' class myGuid, from index 0 on; the array must hold them all (the caller's has 128).
     ''' Entries past the last device are left as they were. True if at least one was found.
     ''' </summary>
     Public Function FindDeviceFromGuid(ByVal myGuid As System.Guid, ByRef devicePathName() As String) As Boolean
@@ -118,11 +118,6 @@ Public Class DeviceManagement
                         End If
 
                         If SetupDiGetDeviceInterfaceDetail(deviceInfoSet, myDeviceInterfaceData, detailDataBuffer, bufferSize, bufferSize, IntPtr.Zero) Then
-                            If devicePathName Is Nothing Then
-                                ReDim devicePathName(memberIndex)
-                            ElseIf memberIndex > UBound(devicePathName) Then
-                                ReDim Preserve devicePathName(memberIndex)
-                            End If
                             devicePathName(memberIndex) = Marshal.PtrToStringAnsi(New IntPtr(detailDataBuffer.ToInt64() + 4))
                             deviceFound = True
                         End If
@@ -218,15 +213,11 @@ Public Class DeviceManagement
                 Return False
             End If
 
-            ' A Unicode window gets the name in UTF-16, an ANSI one in ANSI. A device path
-            ' starts with "\\", so a UTF-16 reading that does not is read again as ANSI.
+            ' The window is Unicode, so the name is UTF-16.
             Dim namePointer As New IntPtr(m.LParam.ToInt64() + DeviceNameOffset)
             Dim deviceNameString As String = Marshal.PtrToStringUni(namePointer, nameBytes \ 2)
             If deviceNameString.IndexOf(Chr(0)) >= 0 Then
                 deviceNameString = deviceNameString.Substring(0, deviceNameString.IndexOf(Chr(0)))
-            End If
-            If Not deviceNameString.StartsWith("\\") Then
-                deviceNameString = Marshal.PtrToStringAnsi(namePointer)
             End If
 
             Return String.Compare(deviceNameString, mydevicePathName, True) = 0
