@@ -22,7 +22,7 @@ Public Class ContentTests
     End Sub
 
     Friend Shared Function MakeImage(ByVal Name As String, ByVal Format As Drawing.Imaging.ImageFormat) As String
-        Dim FilePath As String = Path.Combine(Path.GetTempPath(), Name)
+        Dim FilePath As String = Path.Combine(UiThread.FilesDir, Name)
         Using Bmp As New Bitmap(16, 8)
             Bmp.Save(FilePath, Format)
         End Using
@@ -87,7 +87,7 @@ Public Class ContentTests
                          ' content type 1 (clock), action 00, speed 03; font 00, colour 02
                          Assert.Equal("010003", Mid(Main.RTF_FX1.Text, 14, 6))
                          Assert.Equal("[TIM0]0002000[TIM0]", Mid(Main.RTF_FX1.Text, 36))
-                         Dim Saved As String = Path.Combine(Path.GetTempPath(), "clock.YKLED")
+                         Dim Saved As String = Path.Combine(UiThread.FilesDir, "clock.YKLED")
                          File.Delete(Saved)
                          Dialogs.Answer(DialogResult.OK, Saved)
                          Main.asSaveFile1.PerformClick()

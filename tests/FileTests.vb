@@ -31,7 +31,7 @@ Public Class FileTests
     End Sub
 
     Private Shared Function NewPath(ByVal Name As String) As String
-        Dim FilePath As String = Path.Combine(Path.GetTempPath(), Name)
+        Dim FilePath As String = Path.Combine(UiThread.FilesDir, Name)
         File.Delete(FilePath)
         Return FilePath
     End Function

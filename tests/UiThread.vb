@@ -43,6 +43,13 @@ Public NotInheritable Class UiThread
         End Get
     End Property
 
+    ''' <summary>The tests' own files, in a folder of their own so file dialogs list only them.</summary>
+    Public Shared ReadOnly Property FilesDir As String
+        Get
+            Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "newstm32-tests")).FullName
+        End Get
+    End Property
+
     ''' <summary>
     ''' Starts the main window from a fresh System.ini, with WorkData\Data.RBLED as given (Nothing:
     ''' no saved program), the way the program starts.
