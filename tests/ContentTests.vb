@@ -30,7 +30,7 @@ Public Class ContentTests
     End Function
 
     ' The text editor of Pic11, through its right-click menu.
-    Private Shared Function OpenText(ByVal Main As newstm32.MainForm) As newstm32.RTFForm
+    Friend Shared Function OpenText(ByVal Main As newstm32.MainForm) As newstm32.RTFForm
         Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
         Main.WRTF1.PerformClick()
         Return newstm32.My.MyProject.Forms.RTFForm

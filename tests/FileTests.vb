@@ -8,10 +8,9 @@ Public Class FileTests
         Dim A = ContentTests.MakeImage("a.png", Drawing.Imaging.ImageFormat.Png)
         Dim B = ContentTests.MakeImage("b.png", Drawing.Imaging.ImageFormat.Png)
         ContentTests.NewLayout(Main, "Ra6")
-        Mouse.Press(Main.Pic11, "OnMouseDown", MouseButtons.Right)
-        Main.WRTF1.PerformClick()
-        newstm32.My.MyProject.Forms.RTFForm.RichTextBox1.Text = "Hi"
-        newstm32.My.MyProject.Forms.RTFForm.Button1.PerformClick()
+        Dim R = ContentTests.OpenText(Main)
+        R.RichTextBox1.Text = "Hi"
+        R.Button1.PerformClick()
         Mouse.Press(Main.Pic12, "OnMouseDown", MouseButtons.Right)
         Main.TimeTool.PerformClick()
         newstm32.My.MyProject.Forms.TimeForm.Button4.PerformClick()
