@@ -412,6 +412,8 @@ Partial Public Class MainForm
 			
 			' Mono's RTF ends the last line with \par, which it reads back as one more line.
 			RTFForm.RichTextBox1.Rtf = Str_Len.Replace("\par" & vbLf & "}", "}")
+			' Windows raises TextChanged when Rtf is set (the character count); Mono does not.
+			RTFForm.RichTextBox1_TextChanged(Nothing, Nothing)
 			
 		Else
 			RTFForm.RichTextBox1.Text = ""

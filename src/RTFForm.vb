@@ -319,7 +319,7 @@ l0:
 #Region "Font Event"
 
 
-    Private Sub RichTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RichTextBox1.TextChanged
+    Friend Sub RichTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RichTextBox1.TextChanged
         ' Len counts characters, which the designer caps at 400.
         Label1.Text = GetINI("TRForm", "TRLABEL11", "", LanguageFile) & ":" & CType(Len(RichTextBox1.Text), String) & GetINI("TRForm", "TRLABEL12", "", LanguageFile)
         Return

@@ -59,6 +59,7 @@ Public Class ContentTests
                          For Each Centre In {True, False}
                              R = OpenText(Main)
                              Assert.Equal("AB" & vbLf & "CD" & vbLf, R.RichTextBox1.Text)
+                             Assert.Equal("Characters:6/400", R.Label1.Text)
                              Assert.Equal(Centre, R.ComeText1.Checked)
                              If Centre Then R.ComeText1.PerformClick()
                              R.Button1.PerformClick()
