@@ -59,12 +59,15 @@ Partial Public Class FXForm
                     MainForm.RTF_FX1.SelectionStart = 2
                     MainForm.RTF_FX1.SelectionLength = 10
                     MainForm.RTF_FX1.SelectedText = Data_Long(3, FX_Size(0)) & Data_Long(2, FX_Size(1)) & Data_Long(3, FX_Size(2)) & Data_Long(2, FX_Size(3))
-                    MainForm.RTF_FX2.SelectionStart = 2
-                    MainForm.RTF_FX2.SelectionLength = 10
-                    MainForm.RTF_FX2.SelectedText = Data_Long(3, FX_Size(4)) & Data_Long(2, FX_Size(5)) & Data_Long(3, FX_Size(6)) & Data_Long(2, FX_Size(7))
-                    MainForm.RTF_FX3.SelectionStart = 2
-                    MainForm.RTF_FX3.SelectionLength = 10
-                    MainForm.RTF_FX3.SelectedText = Data_Long(3, FX_Size(8)) & Data_Long(2, FX_Size(9)) & Data_Long(3, FX_Size(10)) & Data_Long(2, FX_Size(11))
+                    ' A single zone has no second or third field to patch.
+                    If FX_Ci = 3 Then
+                        MainForm.RTF_FX2.SelectionStart = 2
+                        MainForm.RTF_FX2.SelectionLength = 10
+                        MainForm.RTF_FX2.SelectedText = Data_Long(3, FX_Size(4)) & Data_Long(2, FX_Size(5)) & Data_Long(3, FX_Size(6)) & Data_Long(2, FX_Size(7))
+                        MainForm.RTF_FX3.SelectionStart = 2
+                        MainForm.RTF_FX3.SelectionLength = 10
+                        MainForm.RTF_FX3.SelectedText = Data_Long(3, FX_Size(8)) & Data_Long(2, FX_Size(9)) & Data_Long(3, FX_Size(10)) & Data_Long(2, FX_Size(11))
+                    End If
                 End If
                 RTF_SaveAll()
                 MainForm.Win_ini(LED_No)
@@ -341,6 +344,7 @@ Partial Public Class FXForm
                 g1.DrawRectangle(pen, New Rectangle(FX_Size(6) + 1, 0, TIR_w, TIR_h + 1))
                 Pi1.Image = im1
         End Select
+        g1.Dispose()
     End Function
 
     Private Sub Ra2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Ra2.CheckedChanged

@@ -94,10 +94,11 @@ Partial Public Class FXForm
                 TraX.Enabled = False
                 TraY.Enabled = True
                 TraY.Minimum = 8
-                ' For example, LED_Y 32, FX_Size(3) 14 and FX_Size(1) 6 give 32 - (8 + 8) = 16.
+                ' Y is the middle band's height here. For example, LED_Y 32, FX_Size(3) 14 and
+                ' FX_Size(1) 6 give 32 - (8 + 8) = 16.
                 TraY.Maximum = LED_Y - (8 + FX_Size(3) - FX_Size(1))
                 TraX.Value = LED_X
-                TraY.Value = FX_Size(7) - 8
+                TraY.Value = FX_Size(7) - FX_Size(5)
             End If
             If FX_Seting Then TraY.Enabled = False
             ini_FX = True
@@ -210,7 +211,10 @@ Partial Public Class FXForm
                 If FX_Now = 3 Or FX_Now = 7 Then
                     FX_Size(3) = Convert.ToInt16(TraY.Value)
                     FX_Size(5) = Convert.ToInt16(TraY.Value)
-                ElseIf FX_Now = 5 Or FX_Now = 6 Then
+                ElseIf FX_Now = 5 Then
+                    FX_Size(7) = FX_Size(5) + Convert.ToInt16(TraY.Value)
+                    FX_Size(9) = FX_Size(7)
+                ElseIf FX_Now = 6 Then
                     FX_Size(7) = Convert.ToInt16(TraY.Value)
                     FX_Size(9) = Convert.ToInt16(TraY.Value)
                 End If

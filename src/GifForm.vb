@@ -123,6 +123,8 @@ Public Class GifForm
             FileNames = openFileDialog.FileNames
             strFiles = ""
             strFiles = FileNames(0)
+            ' Only one GIF is held, so the estimate is taken from 120K afresh for each choice.
+            Gif_Yu_data = 120
             Gif_Yu_ADD(strFiles)
 
             ' When the estimate goes below zero, the chosen file is rejected and the estimate
@@ -150,6 +152,7 @@ Public Class GifForm
         ' Each frame costs LED_X * LED_Y / 4 bytes, and the result is in K. For example, 10 frames
         ' on a 64 x 16 display: 10 * 1024 / 4 / 1024 = 2.5K is taken from the estimate.
         Gif_Yu_data = Gif_Yu_data - count * LED_Y * LED_X / 4 / 1024
+        bmp.Dispose()
         Label1.Text = GetINI("PGForm", "PGLABEL0", "", LanguageFile) & ":" & Gif_Yu_data & "K"
     End Function
 

@@ -415,7 +415,7 @@ L0:
                     Dim Sg As String = ""
                     ' Character 14 is the low hex digit of the seventh byte; 0 gives S, anything
                     ' else D.
-                    Sver = Val(Mid(strDataS, 14, 1))
+                    Sver = HexToDec(Mid(strDataS, 14, 1))
                     If Sver = 0 Then
                         Sg = "S"
                     Else

@@ -48,8 +48,8 @@ Data_New_Csh:
         Dim currentProcess As Process = Process.GetCurrentProcess
         For Each p As Process In Process.GetProcessesByName(currentProcess.ProcessName)
             ' Another process with the same name and a different Id counts only when the running
-            ' assembly's path, with "/" turned into "\", matches this process's main module file.
-            If p.Id <> currentProcess.Id AndAlso System.Reflection.Assembly.GetExecutingAssembly.Location.Replace("/", "\") = currentProcess.MainModule.FileName Then
+            ' assembly's path, with "/" turned into "\", matches that process's main module file.
+            If p.Id <> currentProcess.Id AndAlso System.Reflection.Assembly.GetExecutingAssembly.Location.Replace("/", "\") = p.MainModule.FileName Then
                 Return True
             End If
         Next

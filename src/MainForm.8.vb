@@ -356,13 +356,13 @@ Edit_Hzis:
                             End If
 
                         Else
-                            ' Characters from code 600 up are sent as their UTF-16 code in Korean
-                            ' mode and as double-byte ANSI codes otherwise. Either way this
-                            ' happens only when Type1.Text contains no "EN"; otherwise they are
-                            ' dropped.
+                            ' Characters from code 600 up are sent as their UTF-16 code, four hex
+                            ' digits, in Korean mode and as double-byte ANSI codes otherwise.
+                            ' Either way this happens only when Type1.Text contains no "EN";
+                            ' otherwise they are dropped.
                             If InStr(LanguageFile, "Korean") <> 0 Then
                                 If AscW(JZHZ) >= 600 And EN_Pos = 0 Then
-                                    fs_s &= CData & Hex(AscW(JZHZ))
+                                    fs_s &= CData & Hex(AscW(JZHZ)).PadLeft(4, "0"c)
                                     Byte_OK += 1
                                 End If
                             Else

@@ -1971,7 +1971,7 @@ Partial Class MainForm
         '
         Me.OpenFile1.Image = CType(resources.GetObject("OpenFile1.Image"), System.Drawing.Image)
         Me.OpenFile1.Name = "OpenFile1"
-        Me.OpenFile1.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.D0), System.Windows.Forms.Keys)
+        Me.OpenFile1.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.O), System.Windows.Forms.Keys)
         Me.OpenFile1.Size = New System.Drawing.Size(157, 22)
         Me.OpenFile1.Text = "打开(&O)"
         '

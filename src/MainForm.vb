@@ -140,7 +140,7 @@ Partial Public Class MainForm
     ''' program exits. pvParam is ByRef so that get actions can write the current value back into
     ''' the variable passed.
     ''' </summary>
-    Public Declare Function SystemParametersInfo Lib "user32.dll" Alias "SystemParametersInfoA" (ByVal uiAction As Long, ByVal uiParam As Long, ByRef pvParam As Long, ByVal fWinIni As Long) As Boolean
+    Public Declare Function SystemParametersInfo Lib "user32.dll" Alias "SystemParametersInfoA" (ByVal uiAction As Integer, ByVal uiParam As Integer, ByRef pvParam As Integer, ByVal fWinIni As Integer) As Boolean
 #End Region
 
 #Region "取数字长短"
@@ -165,7 +165,7 @@ Partial Public Class MainForm
 
 #Region "获取操作系统"
     ' 定义函数声明
-    Private Declare Function GetSystemDefaultLCID Lib "kernel32" () As Int64
+    Private Declare Function GetSystemDefaultLCID Lib "kernel32" () As Int32
 #End Region
 
 End Class

@@ -1702,8 +1702,10 @@ ErrHandler:
                 k = i
             End If
         Next
-        ' The loop leaves k at i only when no line overflowed, and then all i lines fit.
+        ' The loop leaves k at i only when no line overflowed, and then all i lines fit. A first
+        ' line taller than FYY still gets one row.
         If k = i Then lines = i
+        If lines = 0 Then lines = 1
         Return lines
     End Function
 
@@ -1805,7 +1807,6 @@ ErrHandler:
                 Else
                     rows = 2
                 End If
-                ' If rows is 0 (the first line is taller than FYY), this integer division throws.
                 rowH = FYY \ rows
                 offsetY = 0
                 charIdx = MainForm.Ri1.GetFirstCharIndexFromLine(0)

@@ -21,9 +21,12 @@ Public Class TimeForm
         c1 = Color_Data_TXT_TWD(Color1.SelectedIndex)
 
         TextRenderer.DrawText(g, "00:00", Fon, p0, c1)
+        g.Dispose()
+        Fon.Dispose()
 
         ' Only the PictureBox gets the 1.5x copy. Callers get the unscaled bitmap.
         Dim img As Bitmap = New Bitmap(bmp, bmp.Width * 1.5, bmp.Height * 1.5)
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = img
         Return bmp
     End Function

@@ -71,6 +71,16 @@ Public Class ContentTests
                          R.Button1.PerformClick()
                          Assert.Equal("110000006432000000303001011", Mid(Main.RTF_FX1.Text, 1, 27))
                          Assert.Equal(35, Main.RTF_FX1.TextLength)
+                         ' Three lines whose first is taller than the partition still draw.
+                         R = OpenText(Main)
+                         R.RichTextBox1.Text = "A" & vbLf & "B" & vbLf & "C"
+                         R.RichTextBox1.SelectAll()
+                         Mouse.Press(R.RichTextBox1, "OnMouseUp")
+                         R.FontSize1.SelectedIndex = R.FontSize1.Items.Count - 1
+                         R.RadS1.Checked = True
+                         R.Button1.PerformClick()
+                         Assert.False(R.Visible)
+                         Assert.Equal("14", Mid(Main.RTF_FX1.Text, 14, 2))
                      End Sub)
     End Sub
 
@@ -150,6 +160,10 @@ Public Class ContentTests
                          Dialogs.Answer(DialogResult.OK, G)
                          F.Button1.PerformClick()
                          Assert.Contains("g.gif", Dialogs.Listed)
+                         ' Chosen again, the one GIF is charged once (0.5K a frame on 64 x 32).
+                         Dialogs.Answer(DialogResult.OK, G)
+                         F.Button1.PerformClick()
+                         Assert.Equal("Free space:119.5K", F.Label1.Text)
                          F.Button5.PerformClick()
                          Assert.Equal("16", Mid(Main.RTF_FX1.Text, 14, 2))
                          Assert.Equal("[GIF0]0[GIF]" & G & "[GIF][GIF0]", Mid(Main.RTF_FX1.Text, 36))

@@ -80,4 +80,25 @@ Public Class LayoutTests
                          Assert.StartsWith("360322006432", Main.RTF_FX3.Text)
                      End Sub)
     End Sub
+
+    <Fact>
+    Public Sub OpenedThreeBandLayoutShowsItsMiddleBandHeight()
+        Dim Saved As String
+        Using Box As New RichTextBox()
+            Box.Text = "[LED_X]64[LED_X]" & vbLf & "[LED_Y]32[LED_Y]" & vbLf & "[LED_LED]LCY[LED_LED]" & vbLf & "[Language]0[Language]" & vbLf &
+                "[ID001][FX001]35000000641210001030300101100000000[FX001][FX002]35000120642410001030300101100000000[FX002][FX003]35000240643210001030300101100000000[FX003][ID001]" & vbLf
+            Saved = Box.Rtf
+        End Using
+        Dim Main = UiThread.StartMain(Saved)
+        UiThread.Run(Sub()
+                         Mouse.Press(Main.TR1, "OnMouseUp")
+                         Main.SetTool1.PerformClick()
+                         Dim FX = newstm32.My.MyProject.Forms.FXForm
+                         ' Layout 5 stacks three bands: 0-12, 12-24 and 24-32.
+                         FX.Radi2.Checked = True
+                         Assert.Equal(12, FX.TraY.Value)
+                         Assert.Equal("X:64,Y:12", FX.Lab2.Text)
+                         FX.Close()
+                     End Sub)
+    End Sub
 End Class

@@ -377,7 +377,7 @@ EXPORT int32_t SendMessageA(void *hwnd, int32_t msg, int32_t wparam, void *lpara
     return 0;
 }
 
-EXPORT int32_t SystemParametersInfoA(int64_t action, int64_t param, int64_t *pv, int64_t winini)
+EXPORT int32_t SystemParametersInfoA(uint32_t action, uint32_t param, int32_t *pv, uint32_t winini)
 {
     errno = 0;
     (void)action; (void)param; (void)pv; (void)winini;
@@ -436,7 +436,7 @@ EXPORT BOOL UnregisterDeviceNotification(HANDLE h)
 
 /* ================= kernel32 ================= */
 
-EXPORT int64_t GetSystemDefaultLCID(void)
+EXPORT uint32_t GetSystemDefaultLCID(void)
 {
     errno = 0;
     const char *vars[] = {"LC_ALL", "LC_MESSAGES", "LANG"};
