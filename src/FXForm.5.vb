@@ -393,6 +393,7 @@ Module GetUinfo
                 End If
             End If
         Next
+        If varkey IsNot Nothing Then varkey.Close()
         Return k
     End Function
 

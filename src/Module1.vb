@@ -403,6 +403,8 @@ Module Module1
                 End If
             Next
         Next
+        ' A picture read from a file is released; the image lists keep their own.
+        If Id >= 113 Then source.Dispose()
         Return result
     End Function
 
@@ -2344,7 +2346,9 @@ ErrHandler:
             gr.Clear(Color.Black)
             picPath = RTF_Find(RTF, "[PICX" & i & "]")
             If Dir(picPath, FileAttribute.Normal) <> "" Then
-                gr.DrawImage(Image.FromFile(picPath), 0, 0)
+                Using pic As Image = Image.FromFile(picPath)
+                    gr.DrawImage(pic, 0, 0)
+                End Using
                 result &= Pli_Data(bmp, picW, picH)
             End If
         Next
@@ -2399,8 +2403,10 @@ ErrHandler:
                     offY = 0
                 End If
                 gr.DrawImage(frameBmp, offX, offY)
+                frameBmp.Dispose()
                 result &= Pli_Data(bmp, picW, picH)
             Next
+            gif.Dispose()
         End If
         Return result
     End Function

@@ -143,19 +143,22 @@ Public Class PicForm
                     ListBox1.Items.Add(Add_Temp)
                 End If
             Next
-            ' Shows whichever file was processed last, even if it was rejected for space.
+            ' Shows whichever file was processed last, even if it was rejected for space. The
+            ' picture it replaces is released, so its file is no longer locked.
+            Dim Pil_Old As Image = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(Add_Temp)
+            If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
         End If
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Timer1.Enabled = False
-        ' The removal below raises SelectedIndexChanged. This flag stops that handler from loading
-        ' an image, and the handler clears it again.
-        DelPil = True
         ' With nothing selected, SelectedItem is Nothing, which VB compares as equal to "", so
         ' nothing is removed or refunded.
         If ListBox1.SelectedItem <> "" Then
+            ' The removal below raises SelectedIndexChanged. This flag stops that handler from
+            ' loading an image, and the handler clears it again.
+            DelPil = True
             ListBox1.Items.Remove(ListBox1.SelectedItem)
             Tu_Yu_Dell()
             PictureBox1.Image = Nothing
@@ -334,7 +337,9 @@ Public Class PicForm
         On Error GoTo EE1
         Timer1.Enabled = False
         If DelPil = False Then
+            Dim Pil_Old As Image = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(ListBox1.SelectedItem.ToString)
+            If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
         End If
         DelPil = False
 EE1:
@@ -342,8 +347,8 @@ EE1:
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' Yu_Pil records whether the cycling preview is running. The button caption toggles with
-        ' it.
-        If Yu_Pil = False Then
+        ' it. Adding, removing or selecting a picture stops the timer, and then a click starts it.
+        If Yu_Pil = False Or Timer1.Enabled = False Then
             Timer1.Enabled = True
             Yu_Pil = True
             Button7.Text = GetINI("PGForm", "PGLABEL9", "", LanguageFile)
@@ -358,7 +363,9 @@ EE1:
         If ListBox1.Items.Count <> 0 Then
             ' Resets the index in case items were removed since the previous tick.
             If PIC_ID1 >= ListBox1.Items.Count Then PIC_ID1 = 0
+            Dim Pil_Old As Image = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(ListBox1.Items(PIC_ID1).ToString)
+            If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
             PIC_ID1 += 1
             ' Wraps back to the first picture so the preview keeps cycling every 500 ms.
             If PIC_ID1 = ListBox1.Items.Count Then PIC_ID1 = 0
