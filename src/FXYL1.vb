@@ -46,6 +46,11 @@ Public Class FXYL1
         FXPil_D.Focus() '使放到的组件前台
     End Sub
 
+    Private Sub FXYL1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' The scaled copy made on Load belongs to this window only.
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
+    End Sub
+
     Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
 
     End Sub

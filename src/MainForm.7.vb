@@ -421,10 +421,10 @@ TRYEXT:
         Flag_Stop = True
         Dim TEST_NO As Short
         TEST_NO = 0
-        ' Only results 1 to 5 match a case below; numbers ending in 6 to 9 or 0 leave every TT
-        ' button unchanged. With no [ID] tag the button is enabled.
-        TEST_NO = LED_NO Mod 10
-        If TEST_NO = 0 Then TEST_NO = 10
+        ' Numbers past 5 (the caller adds the page offset) wrap onto the same five buttons, as in
+        ' TA_Picture. With no [ID] tag the button is enabled.
+        TEST_NO = LED_NO Mod 5
+        If TEST_NO = 0 Then TEST_NO = 5
         Flag = InStr(RTF1.Text, "[ID" & Str_3(LED_NO) & "]")
         If Flag <> 0 Then
             FX_ROL = Val(Mid(RTF1.Text, Flag + 8, 2))
