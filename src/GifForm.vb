@@ -136,9 +136,7 @@ Public Class GifForm
                 End If
             Else
                 TextBox1.Text = strFiles
-                Dim Pil_Old As Image = PictureBox1.Image
-                PictureBox1.Image = System.Drawing.Image.FromFile(strFiles)
-                If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
+                Pil_Show(PictureBox1, System.Drawing.Image.FromFile(strFiles))
                 Gif_P = True
             End If
 
@@ -257,9 +255,7 @@ Public Class GifForm
         ' raising an error.
         On Error GoTo Error_Msg
 
-        Dim Pil_Old As Image = Me.PictureBox1.Image
-        Me.PictureBox1.Image = System.Drawing.Image.FromFile(TextBox1.Text)
-        If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
+        Pil_Show(Me.PictureBox1, System.Drawing.Image.FromFile(TextBox1.Text))
 
         Exit Sub
 Error_Msg:

@@ -293,6 +293,16 @@ Module Module1
     End Function
 
     ''' <summary>
+    ''' Shows Img in Box and then releases the picture it replaces, so that picture's file is no
+    ''' longer locked. Img is made before the call, so a load that fails leaves Box as it was.
+    ''' </summary>
+    Public Sub Pil_Show(ByVal Box As PictureBox, ByVal Img As Image)
+        Dim Pil_Old As Image = Box.Image
+        Box.Image = Img
+        If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Shows BMP in the preview box for slot LED_N and section LED_FX. Slots repeat every 5, so 7
     ''' uses row 2 and 10 uses row 5. LED_FX must be 1, 2 or 3.
     ''' </summary>

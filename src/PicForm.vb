@@ -143,11 +143,8 @@ Public Class PicForm
                     ListBox1.Items.Add(Add_Temp)
                 End If
             Next
-            ' Shows whichever file was processed last, even if it was rejected for space. The
-            ' picture it replaces is released, so its file is no longer locked.
-            Dim Pil_Old As Image = PictureBox1.Image
-            PictureBox1.Image = Image.FromFile(Add_Temp)
-            If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
+            ' Shows whichever file was processed last, even if it was rejected for space.
+            Pil_Show(PictureBox1, Image.FromFile(Add_Temp))
         End If
     End Sub
 
@@ -337,9 +334,7 @@ Public Class PicForm
         On Error GoTo EE1
         Timer1.Enabled = False
         If DelPil = False Then
-            Dim Pil_Old As Image = PictureBox1.Image
-            PictureBox1.Image = Image.FromFile(ListBox1.SelectedItem.ToString)
-            If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
+            Pil_Show(PictureBox1, Image.FromFile(ListBox1.SelectedItem.ToString))
         End If
         DelPil = False
 EE1:
@@ -363,9 +358,7 @@ EE1:
         If ListBox1.Items.Count <> 0 Then
             ' Resets the index in case items were removed since the previous tick.
             If PIC_ID1 >= ListBox1.Items.Count Then PIC_ID1 = 0
-            Dim Pil_Old As Image = PictureBox1.Image
-            PictureBox1.Image = Image.FromFile(ListBox1.Items(PIC_ID1).ToString)
-            If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
+            Pil_Show(PictureBox1, Image.FromFile(ListBox1.Items(PIC_ID1).ToString))
             PIC_ID1 += 1
             ' Wraps back to the first picture so the preview keeps cycling every 500 ms.
             If PIC_ID1 = ListBox1.Items.Count Then PIC_ID1 = 0

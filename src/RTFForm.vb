@@ -744,9 +744,7 @@ l0:
             End If
         End If
 
-        Dim Pil_Old As Image = PictureBox1.Image
-        PictureBox1.Image = Big_Z
-        If Pil_Old IsNot Nothing Then Pil_Old.Dispose()
+        Pil_Show(PictureBox1, Big_Z)
         Big_G.Dispose()
         YL_D1_Draw.Dispose()
         YL_D1.Dispose()

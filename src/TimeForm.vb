@@ -26,8 +26,7 @@ Public Class TimeForm
 
         ' Only the PictureBox gets the 1.5x copy. Callers get the unscaled bitmap.
         Dim img As Bitmap = New Bitmap(bmp, bmp.Width * 1.5, bmp.Height * 1.5)
-        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
-        PictureBox1.Image = img
+        Pil_Show(PictureBox1, img)
         Return bmp
     End Function
 

@@ -83,13 +83,7 @@ Public Class LayoutTests
 
     <Fact>
     Public Sub OpenedThreeBandLayoutShowsItsMiddleBandHeight()
-        Dim Saved As String
-        Using Box As New RichTextBox()
-            Box.Text = "[LED_X]64[LED_X]" & vbLf & "[LED_Y]32[LED_Y]" & vbLf & "[LED_LED]LCY[LED_LED]" & vbLf & "[Language]0[Language]" & vbLf &
-                "[ID001][FX001]35000000641210001030300101100000000[FX001][FX002]35000120642410001030300101100000000[FX002][FX003]35000240643210001030300101100000000[FX003][ID001]" & vbLf
-            Saved = Box.Rtf
-        End Using
-        Dim Main = UiThread.StartMain(Saved)
+        Dim Main = UiThread.StartMain(StartTests.SavedProgram(64, 32, "[ID001][FX001]35000000641210001030300101100000000[FX001][FX002]35000120642410001030300101100000000[FX002][FX003]35000240643210001030300101100000000[FX003][ID001]"))
         UiThread.Run(Sub()
                          Mouse.Press(Main.TR1, "OnMouseUp")
                          Main.SetTool1.PerformClick()
