@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.Runtime.InteropServices
 
 ''' <summary>
-''' The WM_DEVICECHANGE event types OnDeviceChange (MainForm.4.vb) tells apart.
+''' The WM_DEVICECHANGE event types OnDeviceChange (MainForm.SignReplies.vb) tells apart.
 ''' </summary>
 Public Module DeviceManagementDeclarations
     Public Const DBT_DEVICEARRIVAL As Int32 = &H8000

@@ -7,8 +7,8 @@ Imports Microsoft.Win32.SafeHandles
 
 ''' <summary>
 ''' The hid.dll functions and the report transfers MainForm uses to talk to the sign.
-''' MainForm.9.vb imports this class, so its shared members and nested classes are used there
-''' without the "Hid." prefix.
+''' MainForm.SendAndFiles.vb imports this class, so its shared members and nested classes are used
+''' there without the "Hid." prefix.
 ''' </summary>
 Public Class Hid
 
