@@ -1,12 +1,12 @@
 Partial Public Class FXForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub FXForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Every way of closing this dialog re-enables the main window.
         MainForm.Enabled = True
     End Sub
 
-    Function Form1_ini() As Integer
+    Function FXForm_ini() As Integer
         Dim SmaFont As Font
         ' Font.Size is a Single, so storing it in Int16 rounds it to a whole point size.
         Dim SiCH As Int16 = Button1.Font.Size
@@ -37,9 +37,9 @@ Partial Public Class FXForm
         Radi3.Font = SmaFont
     End Function
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FXForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim xx, yy As Int16
-        Form1_ini()
+        FXForm_ini()
         xx = 0
         yy = 0
         FX_Seting = False

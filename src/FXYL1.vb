@@ -7,12 +7,12 @@ Public Class FXYL1
 
     Private Sub FXYL1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            Dim htemenu As Integer
+            Dim hMenu As Integer
             Dim itemcount As Integer
             ' Any failure in these menu calls closes the preview.
-            htemenu = GetSystemMenu(Me.Handle.ToInt32, False) ' 取得MENU的句柄
-            itemcount = GetMenuItemCount(htemenu) ' 取得有多少菜单项
-            RemoveMenu(htemenu, itemcount - 1, MF_DISABLED Or MF_BYPOSITION) ' 移除最后一个菜单项
+            hMenu = GetSystemMenu(Me.Handle.ToInt32, False) ' 取得MENU的句柄
+            itemcount = GetMenuItemCount(hMenu) ' 取得有多少菜单项
+            RemoveMenu(hMenu, itemcount - 1, MF_DISABLED Or MF_BYPOSITION) ' 移除最后一个菜单项
         Catch exp As Exception
             Close()
         End Try

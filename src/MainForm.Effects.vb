@@ -450,7 +450,7 @@ TRYEXT:
                 TT5.Enabled = Flag_Stop
         End Select
     End Function
-    Private Sub ATO255_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AT0.Click, AT1.Click, AT4.Click, AT5.Click _
+    Private Sub AT0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AT0.Click, AT1.Click, AT4.Click, AT5.Click _
     , AT6.Click, AT7.Click, AT10.Click, AT11.Click, AT12.Click, AT13.Click, AT16.Click, AT17.Click, AT14.Click _
     , AT15.Click, AT8.Click, AT9.Click, AT18.Click, AT2.Click, AT3.Click, AT19.Click, AT30.Click
         Dim S_AT As String = ""

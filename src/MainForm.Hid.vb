@@ -27,7 +27,7 @@ Partial Public Class MainForm
 
     '*--------------------------------------------------------------------------------------------------------*'
 
-    Private Sub frmMain_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
+    Private Sub MainForm_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Closed
         Try
             Shutdown()
 
@@ -184,7 +184,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub GetVendorAndProductIDsFromTextBoxes _
+    Private Sub GetVendorAndProductIDs _
        (ByRef myVendorID As Integer, ByRef myProductID As Integer)
 
         Try

@@ -188,7 +188,7 @@ Partial Public Class MainForm
 	End Sub
 	
 	
-	Private Sub Pan0el1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, Panel1.MouseMove, Panel4.MouseMove, Pic1.MouseMove, Tool2.MouseMove, Tool3.MouseMove, Tool4.MouseMove, Pic2.MouseMove, Pic3.MouseMove, Pic4.MouseMove, Pic5.MouseMove
+	Private Sub Panel1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, Panel1.MouseMove, Panel4.MouseMove, Pic1.MouseMove, Tool2.MouseMove, Tool3.MouseMove, Tool4.MouseMove, Pic2.MouseMove, Pic3.MouseMove, Pic4.MouseMove, Pic5.MouseMove
 		ActPil1.Visible = False
 		
 	End Sub
@@ -484,7 +484,7 @@ ERR1:
 		
 	End Function
 	
-	Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PICTool1.Click
+	Private Sub PICTool1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PICTool1.Click
 		VB6.ShowForm(PicForm, VB6.FormShowConstants.Modeless, Me)
 		' The main form stays disabled after this; nothing here re-enables it.
 		Me.Enabled = False
@@ -495,7 +495,7 @@ ERR1:
 		Me.Enabled = False
 	End Sub
 	
-	Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WRTF1.Click
+	Private Sub WRTF1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WRTF1.Click
 		RTFForm_Show()
 	End Sub
 End Class

@@ -154,7 +154,7 @@ Partial Public Class MainForm
         HID_HM_Str = ""
         ReadAndWriteToDevice("4C4359F20000000000000000")
         Delay_USB_HID()
-        Dim Str1 As String, comx As String
+        Dim Str1 As String, Ver_Major As String
 
         ' A valid reply is 128 hex characters, one 64-byte report.
         If HID_HM_Str.Length = 128 Then
@@ -163,7 +163,7 @@ Partial Public Class MainForm
                 Str1 = Chr(HexToDec(Mid(strDataS, 3, 2)))
                 If Str1 = "W" Then                       '确定是设置格式
 
-                    comx = Val(HexToDec(Mid(strDataS, 5, 2)))
+                    Ver_Major = Val(HexToDec(Mid(strDataS, 5, 2)))
                     ' Width is two bytes, high byte first. For example, 01 40 gives 1 * 256 + 64 =
                     ' 320.
                     Dim Dev_X As Short = HexToDec(Mid(strDataS, 9, 2)) * 256 + HexToDec(Mid(strDataS, 11, 2))
@@ -179,7 +179,7 @@ Partial Public Class MainForm
 
                     End If
                     Type1.Text = " Type:WD32" & LED_X
-                    ZktextTool.Text = GetINI("COMtext", "COM_Text7", "", LanguageFile) & "(" & GetINI("COMtext", "COM_Text8", "", LanguageFile) & ":V" & comx & "." & Val(HexToDec(Mid(strDataS, 7, 2))) & ")"
+                    ZktextTool.Text = GetINI("COMtext", "COM_Text7", "", LanguageFile) & "(" & GetINI("COMtext", "COM_Text8", "", LanguageFile) & ":V" & Ver_Major & "." & Val(HexToDec(Mid(strDataS, 7, 2))) & ")"
                     ComTool1.Image = SysI.Images(0)
                     FS_B = FS_Data_All()
 
@@ -502,7 +502,7 @@ SAA1:
     '
     'Summary:
     '  Use Plug and Play to find a device that has the VendorID and ProductID
-    '  specified in the form's text boxes.
+    '  that GetVendorAndProductIDs gives.
     '
     'Parameters:
     '  myDeviceDetected must be declared as a public variable.
@@ -515,7 +515,7 @@ SAA1:
     Private Function FindTheHid() As Boolean
         ' ----------------------------------------------------------
         ' - Finds a device that has the VendorID and ProductID     -
-        ' - values entered in the text boxes of the form.          -
+        ' - values that GetVendorAndProductIDs gives.              -
         ' ----------------------------------------------------------
 
         Try
@@ -544,7 +544,7 @@ SAA1:
             myDeviceDetected = False
             Dim myProductId As Integer
             Dim myVendorId As Integer
-            GetVendorAndProductIDsFromTextBoxes(myVendorId, myProductId)
+            GetVendorAndProductIDs(myVendorId, myProductId)
             ' ***
             ' The HID GUID specifies the kind of interface that
             ' is supported by a HID, not the specific device.
@@ -615,7 +615,7 @@ SAA1:
 
                             ' ***
                             ' Find out if the device matches the one being searched for.
-                            ' Compare the Vendor ID and product ID with the values entered in the text boxes.
+                            ' Compare the Vendor ID and product ID with the values searched for.
                             ' ***
 
                             If ((MyHid.DeviceAttributes.VendorID = myVendorId) _

@@ -6,7 +6,7 @@ Imports Microsoft.Win32
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "Form1 "
+#Region "Korean menu, delete, find and send data"
 
     Private Sub LTOOLS4_Click(sender As Object, e As EventArgs) Handles LTOOLS4.Click
         If LTOOLS4.Checked = False Then
@@ -115,7 +115,7 @@ Partial Public Class MainForm
                     ' Byte 2 is the major version, byte 3 the minor version, bytes 4-5 the width
                     ' (high byte first) and byte 6 the height. For example, 01 40 gives a width of
                     ' 320.
-                    Dim Type_N As Int16 = Val(HexToDec(Mid(strDataS, 5, 2)))
+                    Dim Ver_Major As Int16 = Val(HexToDec(Mid(strDataS, 5, 2)))
                     Dim Size_X As Int16 = (HexToDec(Mid(strDataS, 9, 2)) * 256) + HexToDec(Mid(strDataS, 11, 2))
                     Dim Size_Y As Int16 = HexToDec(Mid(strDataS, 13, 2))
 
@@ -129,7 +129,7 @@ Partial Public Class MainForm
 
                     Type1.Text = " Type:WD32" & LED_X
 
-                    ZktextTool.Text = GetINI("COMtext", "COM_Text7", "", LanguageFile) & "(" & GetINI("COMtext", "COM_Text8", "", LanguageFile) & ":V" & Type_N & "." & Val(HexToDec(Mid(strDataS, 7, 2))) & ")"
+                    ZktextTool.Text = GetINI("COMtext", "COM_Text7", "", LanguageFile) & "(" & GetINI("COMtext", "COM_Text8", "", LanguageFile) & ":V" & Ver_Major & "." & Val(HexToDec(Mid(strDataS, 7, 2))) & ")"
                     Me.Enabled = True
                     ComTool1.Image = SysI.Images(0)
 

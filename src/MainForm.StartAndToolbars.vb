@@ -303,7 +303,7 @@ SysError: If MessageBox.Show("Need to reinstall the software run error", "Error"
         End If
     End Sub
 
-    Private Sub ATO3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles AT0.MouseMove, AT1.MouseMove,
+    Private Sub AT0_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles AT0.MouseMove, AT1.MouseMove,
                      AT2.MouseMove, AT3.MouseMove, AT4.MouseMove, AT5.MouseMove, AT6.MouseMove, AT7.MouseMove, AT8.MouseMove,
                      AT9.MouseMove, AT10.MouseMove, AT11.MouseMove, AT12.MouseMove, AT13.MouseMove, AT14.MouseMove,
                      AT15.MouseMove, AT16.MouseMove, AT17.MouseMove, AT18.MouseMove, AT19.MouseMove, AT30.MouseMove, YDTool.MouseMove,
@@ -343,7 +343,7 @@ SysError: If MessageBox.Show("Need to reinstall the software run error", "Error"
         Me.Enabled = False
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolNew1.Click
+    Private Sub ToolNew1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolNew1.Click
         Support.ShowForm(FXForm, 0, Me)
         Me.Enabled = False
     End Sub

@@ -277,19 +277,19 @@ Module Module1
     End Function
 
     ''' <summary>
-    ''' lpDefault is not passed on; the result is whatever Class1.INIRead returns.
+    ''' lpDefault is not passed on; the result is whatever IniFile.INIRead returns.
     ''' </summary>
-    Public Function GetINI(ByVal Section As String, ByVal AppName As String, ByVal lpDefault As String, ByVal FileName As String) As String
-        Dim ini As New Class1
-        Return ini.INIRead(FileName, Section, AppName)
+    Public Function GetINI(ByVal Section As String, ByVal KeyName As String, ByVal lpDefault As String, ByVal FileName As String) As String
+        Dim ini As New IniFile
+        Return ini.INIRead(FileName, Section, KeyName)
     End Function
 
     ''' <summary>
-    ''' Writes lpDefault as the value of AppName in Section.
+    ''' Writes Value as the value of KeyName in Section.
     ''' </summary>
-    Public Function WriteINI(ByVal Section As String, ByVal AppName As String, ByVal lpDefault As String, ByVal FileName As String) As Long
-        Dim ini As New Class1
-        ini.INIWrite(FileName, Section, AppName, lpDefault)
+    Public Function WriteINI(ByVal Section As String, ByVal KeyName As String, ByVal Value As String, ByVal FileName As String) As Long
+        Dim ini As New IniFile
+        ini.INIWrite(FileName, Section, KeyName, Value)
     End Function
 
     ''' <summary>

@@ -1,6 +1,6 @@
 Public Class RTFForm
 
-#Region "Fom OnLoad"
+#Region "Form OnLoad"
     Dim Rtfstr As String
     Private Const PI As Double = 3.14159265
     Dim YL_ini_Ture As Boolean = False
@@ -32,9 +32,9 @@ Public Class RTFForm
         Buff.DrawImage(Colorim(die.Index), chk_Rect)
     End Sub
 
-    Protected Overrides Sub onClosing(ByVal e As System.ComponentModel.CancelEventArgs)
+    Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
     End Sub
-    Function Form2_ini() As Int16
+    Function RTFForm_ini() As Int16
         Dim Fonts As Font
         Dim Fsize As Int16
         GB1.Text = GetINI("MENU", "PREVIEW", "", LanguageFile)
@@ -77,8 +77,8 @@ Public Class RTFForm
     Private Sub RTFForm_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         MainForm.Enabled = True
     End Sub
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Form2_ini()
+    Private Sub RTFForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        RTFForm_ini()
         ' Placed 100 pixels below the main window's top and centred horizontally over it.
         Me.Top = MainForm.Top + 100
         Me.Left = MainForm.Left + (MainForm.Width - Me.Width) / 2
@@ -362,7 +362,7 @@ l0:
         JM_YL()
     End Sub
 
-    Private Sub Font1__SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Font1.SelectedIndexChanged
+    Private Sub Font1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Font1.SelectedIndexChanged
         Dim Texts As Drawing.Font
         Dim s1 As Int16
         On Error GoTo l0

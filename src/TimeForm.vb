@@ -69,7 +69,7 @@ Public Class TimeForm
 
     End Sub
 
-    Function Form2_ini() As Short
+    Function TimeForm_ini() As Short
         Dim FF As Font
         Dim ZZ_Size As Short
 
@@ -100,7 +100,7 @@ Public Class TimeForm
         Dim ZA As Short
         Dim t7, t6 As String
 
-        Form2_ini()
+        TimeForm_ini()
 
         KS_ini = False
         Dim now_year As String = Mid(Now.Year, 3, 2)

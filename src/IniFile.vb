@@ -4,7 +4,7 @@ Imports System.Text
 ''' <summary>
 ''' Plain managed INI reading and writing (UTF-8), used by GetINI and WriteINI in Module1.
 ''' </summary>
-Public Class Class1
+Public Class IniFile
 
     ''' <summary>
     ''' The value of Key in [Section], or "" when the file, section or key is missing.
