@@ -35,13 +35,11 @@ Public Class FXYL1
         Me.Text = YL_Char
 
         img = FXPil_D.Image
-        Dim btm As Bitmap
 
         If IsNothing(FXPil_D.Image) = False Then
             ' The bitmap scales the whole image by fd, while the box scales the size minus 2.
             ' CenterImage crops the difference evenly on each side.
-            btm = New Bitmap(img, img.Width * fd, img.Height * fd)
-            PictureBox1.Image = btm
+            PictureBox1.Image = New Bitmap(img, img.Width * fd, img.Height * fd)
         End If
         FXPil_D.Focus() '使放到的组件前台
     End Sub

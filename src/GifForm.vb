@@ -225,9 +225,7 @@ Public Class GifForm
                 RTF_TEMP.SelectionStart = 12
                 RTF_TEMP.SelectionLength = 12
                 RTF_TEMP.SelectedText = "00000030300101100000000"
-                Dim Dim_Strings As String
-                Dim_Strings = "00000000000000000030300101100000000"
-                MainForm.FX_Datini(Dim_Strings)
+                MainForm.FX_Datini("00000000000000000030300101100000000")
                 RTF_TEMP.SelectionStart = 35
                 RTF_TEMP.SelectionLength = RTF_TEMP.TextLength - 35
                 RTF_TEMP.SelectedText = ""

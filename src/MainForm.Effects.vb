@@ -493,12 +493,10 @@ TRYEXT:
     Private Sub TZ1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TZ1.Click _
     , TZ2.Click, TZ3.Click, TZ4.Click, TZ5.Click
         Dim T_Stop As Short
-        Dim TWD_data As String
-        TWD_data = "00000000000000000030300101000000000"
         ' Resets the icons of the panel selected before the click, while LED_No still holds that
         ' panel.
         If LED_No <> 0 Then
-            FX_Datini(TWD_data)
+            FX_Datini("00000000000000000030300101000000000")
         End If
         LED_CS_Ture(0)
         Pic_BK_Ture(0)

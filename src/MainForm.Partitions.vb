@@ -25,13 +25,12 @@ Partial Public Class MainForm
 			
 			' Clears the border on every other box; the border on this one is set at the end.
 			Pic_BK_Ture(ii)
-			Dim FF1 As String = "00000000000000000030300101100000000"
 			' Skipped while LED_No is 0.
-			If LED_No <> 0 Then FX_Datini(FF1)
+			If LED_No <> 0 Then FX_Datini("00000000000000000030300101100000000")
 			
 			FX_Now = 1
 			' Integer division gives the screen digit, e.g. "32" -> 3.
-			LED_CS_Ture(CStr(CDbl(Val(ii)) \ 10))
+			LED_CS_Ture(CStr(Val(ii) \ 10))
 			
 			' "Pic32" -> 32 \ 10 = 3 (screen) and 32 Mod 10 = 2 (partition).
 			LED_No = CLng(Replace(kk1, "Pic", "")) \ 10
@@ -48,7 +47,7 @@ Partial Public Class MainForm
 				FX_Datini(RTF_FX3.Text)
 			End If
 			
-			CType(sender, PictureBox).BorderStyle = BorderStyle.Fixed3D
+			o_Bk.BorderStyle = BorderStyle.Fixed3D
 			
 		End If
 		Pic_Dou_Ci = Pic_Dou_Ci + 1
@@ -156,8 +155,7 @@ Partial Public Class MainForm
 		M_Y = e.Y
 		
 		PIC_Lines = CType(sender, PictureBox)
-		Dim FX As New PictureBox
-		FX = CType(sender, PictureBox)
+		Dim FX As PictureBox = CType(sender, PictureBox)
 		' Character 5 of the name is the partition digit: "Pic32" -> "2" -> "II".
 		If Mid(FX.Name, 5, 1) = "1" Then
 			L_No = "I"

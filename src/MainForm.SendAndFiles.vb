@@ -163,7 +163,7 @@ Partial Public Class MainForm
                 Str1 = Chr(HexToDec(Mid(strDataS, 3, 2)))
                 If Str1 = "W" Then                       '确定是设置格式
 
-                    Ver_Major = Val(HexToDec(Mid(strDataS, 5, 2)))
+                    Ver_Major = HexToDec(Mid(strDataS, 5, 2))
                     ' Width is two bytes, high byte first. For example, 01 40 gives 1 * 256 + 64 =
                     ' 320.
                     Dim Dev_X As Short = HexToDec(Mid(strDataS, 9, 2)) * 256 + HexToDec(Mid(strDataS, 11, 2))
@@ -179,7 +179,7 @@ Partial Public Class MainForm
 
                     End If
                     Type1.Text = " Type:WD32" & LED_X
-                    ZktextTool.Text = GetINI("COMtext", "COM_Text7", "", LanguageFile) & "(" & GetINI("COMtext", "COM_Text8", "", LanguageFile) & ":V" & Ver_Major & "." & Val(HexToDec(Mid(strDataS, 7, 2))) & ")"
+                    ZktextTool.Text = GetINI("COMtext", "COM_Text7", "", LanguageFile) & "(" & GetINI("COMtext", "COM_Text8", "", LanguageFile) & ":V" & Ver_Major & "." & HexToDec(Mid(strDataS, 7, 2)) & ")"
                     ComTool1.Image = SysI.Images(0)
                     FS_B = FS_Data_All()
 
@@ -359,7 +359,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub AboutTool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutTool.Click
-        VB6.ShowForm(AboutBox1, 0, Me)
+        VB6.ShowForm(AboutBox1, VB6.FormShowConstants.Modeless, Me)
         ' The main form is disabled after the About box opens, and nothing here enables it again.
         Me.Enabled = False
     End Sub

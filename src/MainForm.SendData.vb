@@ -60,12 +60,11 @@ Partial Public Class MainForm
 
 
             ' This keeps the first 12 characters, writes the 23-character default after them and
-            ' cuts everything past 35, so the box matches FX_Str.
+            ' cuts everything past 35, so the box matches the record FX_Datini shows.
             RTF_FX.SelectionStart = 12
             RTF_FX.SelectionLength = 12
             RTF_FX.SelectedText = "00000030300101100000000"
-            Dim FX_Str As String = "00000000000000000030300101100000000"
-            FX_Datini(FX_Str)
+            FX_Datini("00000000000000000030300101100000000")
             RTF_FX.SelectionStart = 35
             RTF_FX.SelectionLength = RTF_FX.TextLength - 35
             RTF_FX.SelectedText = ""
@@ -115,7 +114,7 @@ Partial Public Class MainForm
                     ' Byte 2 is the major version, byte 3 the minor version, bytes 4-5 the width
                     ' (high byte first) and byte 6 the height. For example, 01 40 gives a width of
                     ' 320.
-                    Dim Ver_Major As Int16 = Val(HexToDec(Mid(strDataS, 5, 2)))
+                    Dim Ver_Major As Int16 = HexToDec(Mid(strDataS, 5, 2))
                     Dim Size_X As Int16 = (HexToDec(Mid(strDataS, 9, 2)) * 256) + HexToDec(Mid(strDataS, 11, 2))
                     Dim Size_Y As Int16 = HexToDec(Mid(strDataS, 13, 2))
 
@@ -129,7 +128,7 @@ Partial Public Class MainForm
 
                     Type1.Text = " Type:WD32" & LED_X
 
-                    ZktextTool.Text = GetINI("COMtext", "COM_Text7", "", LanguageFile) & "(" & GetINI("COMtext", "COM_Text8", "", LanguageFile) & ":V" & Ver_Major & "." & Val(HexToDec(Mid(strDataS, 7, 2))) & ")"
+                    ZktextTool.Text = GetINI("COMtext", "COM_Text7", "", LanguageFile) & "(" & GetINI("COMtext", "COM_Text8", "", LanguageFile) & ":V" & Ver_Major & "." & HexToDec(Mid(strDataS, 7, 2)) & ")"
                     Me.Enabled = True
                     ComTool1.Image = SysI.Images(0)
 

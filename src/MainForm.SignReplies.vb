@@ -421,13 +421,13 @@ L0:
                     Else
                         Sg = "D"
                     End If
-                    Dim S1 As String = Val(HexToDec(Mid(strDataS, 15, 2)))
+                    Dim S1 As String = HexToDec(Mid(strDataS, 15, 2))
 
-                    Tv = Val(HexToDec(Mid(strDataS, 17, 2)))
+                    Tv = HexToDec(Mid(strDataS, 17, 2))
                     ' The minor number is added in decimal with no padding. Example: 02 0A gives
                     ' 2.10, and 02 05 gives 2.5.
                     S1 += "." & Tv
-                    LED_LG = Val(HexToDec(Mid(strDataS, 19, 2)))
+                    LED_LG = HexToDec(Mid(strDataS, 19, 2))
                     Dim Sc As String
                     ' Code 0 gives SC, 1 gives TC, and any other value gives EN.
                     If LED_LG = 0 Then

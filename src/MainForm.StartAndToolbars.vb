@@ -20,8 +20,7 @@ Partial Public Class MainForm
         End If
         ' The file counts as valid only if its [LED_LED] section holds "LCY". Otherwise it is
         ' replaced with defaults.
-        Dim Dz = RTF_Find(RTF1.Text, "[LED_LED]")
-        If Trim(RTF1.Text) = "" Or Dz <> "LCY" Then
+        If Trim(RTF1.Text) = "" Or RTF_Find(RTF1.Text, "[LED_LED]") <> "LCY" Then
 Data_New_Csh:
             LED_X = 64
             LED_Y = 32
@@ -106,13 +105,11 @@ Data_New_Csh:
         Me.Width = 625
         ' The window is centred, then raised by 100 pixels, but never placed above 20. On a 1080
         ' by 1920 screen, Top is (1080-420)/2-100 = 230 and Left is CInt((1920-625)/2) = 648.
-        Dim HPJ = CInt((My.Computer.Screen.Bounds.Height - Me.Height) / 2 - 100)
-        Dim WPJ = CInt((My.Computer.Screen.Bounds.Width - Me.Width) / 2)
-        Me.Top = HPJ
+        Me.Top = CInt((My.Computer.Screen.Bounds.Height - Me.Height) / 2 - 100)
         If Me.Top <= 0 Then
             Me.Top = 20
         End If
-        Me.Left = WPJ
+        Me.Left = CInt((My.Computer.Screen.Bounds.Width - Me.Width) / 2)
         LoadForm.Show()
         Jindu1.Visible = False
         ActPil1.Visible = False
@@ -164,10 +161,9 @@ SysError: If MessageBox.Show("Need to reinstall the software run error", "Error"
         ' The popup opens beside the pressed button. Each lower button adds one button height plus
         ' 28, plus a growing extra (10, 15, 18, 23). TR3 lands at Y + 2*height + 71.
         Dim Fmp As New Point(Tool1.Location.X + TR1.Width + 2, Tool1.Location.Y + TR1.Height / 2)
-        Dim LEDT As String = "00000000000000000030300101000000000"
         ' Passes a reset effect string to FX_Datini only after a slot has been chosen before.
         If LED_No <> 0 Then
-            FX_Datini(LEDT)
+            FX_Datini("00000000000000000030300101000000000")
         End If
         LED_CS_Ture(CStr(0)) : Pic_BK_Ture(CStr(0))
         Select Case CType(sender, ToolStripButton).Name
@@ -338,13 +334,13 @@ SysError: If MessageBox.Show("Need to reinstall the software run error", "Error"
     End Sub
 
     Private Sub SetTool1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTool1.Click
-        Support.ShowForm(FXForm, 0, Me)
+        Support.ShowForm(FXForm, FormShowConstants.Modeless, Me)
         ' The main form stays disabled after the editor opens, until something enables it again.
         Me.Enabled = False
     End Sub
 
     Private Sub ToolNew1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolNew1.Click
-        Support.ShowForm(FXForm, 0, Me)
+        Support.ShowForm(FXForm, FormShowConstants.Modeless, Me)
         Me.Enabled = False
     End Sub
 
@@ -381,11 +377,11 @@ SysError: If MessageBox.Show("Need to reinstall the software run error", "Error"
             Pic_Dou = True
             Me.Enabled = False
         ElseIf RTF_Find(TXThxt, "[TIM0]") <> "" Then
-            Support.ShowForm(TimeForm, 0, Me) : Pic_Dou = True : Me.Enabled = False
+            Support.ShowForm(TimeForm, FormShowConstants.Modeless, Me) : Pic_Dou = True : Me.Enabled = False
         ElseIf RTF_Find(TXThxt, "[PIC0]") <> "" Then
-            Support.ShowForm(PicForm, 0, Me) : Pic_Dou = True : Me.Enabled = False
+            Support.ShowForm(PicForm, FormShowConstants.Modeless, Me) : Pic_Dou = True : Me.Enabled = False
         ElseIf RTF_Find(TXThxt, "[GIF0]") <> "" Then
-            Support.ShowForm(GifForm, 0, Me) : Pic_Dou = True : Me.Enabled = False
+            Support.ShowForm(GifForm, FormShowConstants.Modeless, Me) : Pic_Dou = True : Me.Enabled = False
         End If
     End Function
 
@@ -397,15 +393,15 @@ SysError: If MessageBox.Show("Need to reinstall the software run error", "Error"
         LED_Time_Data_Ture = False
         TXT_True = RTF_Find(RTF_FX1.Text, "[TIM0]")
         If TXT_True <> "" Then
-            LED_Time_Data_Ture = True : LED_Time_Data_Ture = LED_Time_Data_Ture : Exit Function
+            LED_Time_Data_Ture = True : Exit Function
         End If
         TXT_True = RTF_Find(RTF_FX2.Text, "[TIM0]")
         If TXT_True <> "" Then
-            LED_Time_Data_Ture = True : LED_Time_Data_Ture = LED_Time_Data_Ture : Exit Function
+            LED_Time_Data_Ture = True : Exit Function
         End If
         TXT_True = RTF_Find(RTF_FX3.Text, "[TIM0]")
         If TXT_True <> "" Then
-            LED_Time_Data_Ture = True : LED_Time_Data_Ture = LED_Time_Data_Ture : Exit Function
+            LED_Time_Data_Ture = True : Exit Function
         End If
     End Function
 

@@ -129,8 +129,7 @@ Module Module1
         Else
             menuFont = New Font("Arial", fontSize)
         End If
-        Dim menuText As String = GetINI("MENU", "FILE", "", LanguageFile)
-        MainForm.FileTool.Text = menuText
+        MainForm.FileTool.Text = GetINI("MENU", "FILE", "", LanguageFile)
         MainForm.NewFile1.Text = GetINI("MENU", "NEWFILE", "", LanguageFile)
         MainForm.OpenFile1.Text = GetINI("MENU", "OPENFILE", "", LanguageFile)
         MainForm.SaveFile1.Text = GetINI("MENU", "SAVEFILE", "", LanguageFile)
@@ -566,15 +565,13 @@ ErrHandler:
     ''' for negative values, so no padding is added.
     ''' </summary>
     Public Function ADD_JS_Str(ByVal Add As Integer) As String
-        Dim result As String = ""
         Dim hexStr As String = Hex(Add)
         Dim zeros As String = ""
         Dim i As Short
         For i = 1 To 8 - hexStr.Length
             zeros &= "0"
         Next
-        result = zeros & hexStr
-        Return result
+        Return zeros & hexStr
     End Function
 
     ''' <summary>
@@ -865,13 +862,11 @@ ErrHandler:
     Public Function RTF_Del_ZY(ByVal Strin As String, ByVal Zy As String) As String
         Dim lenTag As Integer
         Dim result As String = ""
-        Dim part As String
         Dim startPos As Integer = InStr(Strin, Zy)
         Dim endPos As Integer = InStrRev(Strin, Zy)
         lenTag = Zy.Length
         If startPos <> 0 And endPos <> 0 Then
-            part = Mid(Strin, startPos, endPos - startPos + lenTag)
-            result = Replace(Strin, part, "")
+            result = Replace(Strin, Mid(Strin, startPos, endPos - startPos + lenTag), "")
         End If
         Return result
     End Function
@@ -948,7 +943,6 @@ ErrHandler:
         portName = ""
         Dim lastIdx As Short
         Dim i As Integer
-        Dim reply As String
         If LED_COM_GDT_Ture Then
             MainForm.Jindu1.Visible = True
         Else
@@ -969,8 +963,7 @@ ErrHandler:
             MainForm.Jindu1.Value = i + 1
             If Not COM_Ture() Then
                 ' The probe string is 26 hex digits, which is the 13 bytes PcomFS requires.
-                reply = PcomFS("80480000000000000000004880")
-                If reply <> "" Then
+                If PcomFS("80480000000000000000004880") <> "" Then
                     ' Gives a reply 100 ms to arrive, while DoEvents lets received data be
                     ' processed.
                     Threading.Thread.Sleep(100)
@@ -1022,10 +1015,9 @@ ErrHandler:
         LED_Y = 16
         ' LED_X is read from char 4 up to two chars before the first "-". LED_Y is always 16.
         LED_X = CInt(Mid(result, 3, dashPos - 5))
-        dashPos = InStr(comstr, "(")
         Dim closePos As Short = InStr(comstr, ")")
         Find_Com_ID_data = comstr
-        result = Mid(comstr, dashPos + 1, closePos - dashPos - 1)
+        result = Mid(comstr, parenPos + 1, closePos - parenPos - 1)
         Return result
     End Function
 
@@ -1290,29 +1282,29 @@ ErrHandler:
     ''' file. Unknown codes give 0.
     ''' </summary>
     Public Function Font_FH_CN(ByVal FT As String) As Short
-        Dim idx As String = CStr(0)
+        Dim idx As Short = 0
         If InStr(LanguageFile, "Korean") <> 0 Then
             If FT = "12X12" Then
-                idx = CStr(0)
+                idx = 0
             ElseIf FT = "16X16" Then
-                idx = CStr(1)
+                idx = 1
             ElseIf FT = "16X16B" Then
-                idx = CStr(2)
+                idx = 2
             ElseIf FT = "16X16C" Then
-                idx = CStr(3)
+                idx = 3
             End If
         Else
             If FT = "12X12" Then
-                idx = CStr(0)
+                idx = 0
             ElseIf FT = "16X16" Then
-                idx = CStr(1)
+                idx = 1
             ElseIf FT = "24X24" Then
-                idx = CStr(2)
+                idx = 2
             ElseIf FT = "32X32" Then
-                idx = CStr(3)
+                idx = 3
             End If
         End If
-        Return CShort(idx)
+        Return idx
     End Function
 
     ''' <summary>
@@ -1320,43 +1312,43 @@ ErrHandler:
     ''' narrow code of the same height, so 16X16 and 8X16 both give 6.
     ''' </summary>
     Public Function Font_FH_EN(ByVal FT As String) As Short
-        Dim idx As String = CStr(0)
+        Dim idx As Short = 0
         If FT = "6X8" Then
-            idx = CStr(0)
+            idx = 0
         ElseIf FT = "7X8" Then
-            idx = CStr(1)
+            idx = 1
         ElseIf FT = "7X8B" Then
-            idx = CStr(2)
+            idx = 2
         ElseIf FT = "6X12" Or FT = "12X12" Then
-            idx = CStr(3)
+            idx = 3
         ElseIf FT = "12A" Then
-            idx = CStr(4)
+            idx = 4
         ElseIf FT = "12T" Then
-            idx = CStr(5)
+            idx = 5
         ElseIf FT = "8X16" Or FT = "16X16" Then
-            idx = CStr(6)
+            idx = 6
         ElseIf FT = "8X16B" Then
-            idx = CStr(7)
+            idx = 7
         ElseIf FT = "16A" Then
-            idx = CStr(8)
+            idx = 8
         ElseIf FT = "16T" Then
-            idx = CStr(9)
+            idx = 9
         ElseIf FT = "12X24" Or FT = "24X24" Then
-            idx = CStr(10)
+            idx = 10
         ElseIf FT = "24A" Then
-            idx = CStr(11)
+            idx = 11
         ElseIf FT = "24T" Then
-            idx = CStr(12)
+            idx = 12
         ElseIf FT = "16X32" Or FT = "32X32" Then
-            idx = CStr(13)
+            idx = 13
         ElseIf FT = "16X32B" Then
-            idx = CStr(14)
+            idx = 14
         ElseIf FT = "32A" Then
-            idx = CStr(15)
+            idx = 15
         ElseIf FT = "32T" Then
-            idx = CStr(16)
+            idx = 16
         End If
-        Return CShort(idx)
+        Return idx
     End Function
 
     ''' <summary>
@@ -2379,11 +2371,8 @@ ErrHandler:
         Dim bmp As New Bitmap(picW + 2, picH + 2)
         gr = Graphics.FromImage(bmp)
         result = ""
-        Dim gifFile As String
         Dim offX As Short, offY As Short
-        Dim gifPath As String = ""
-        gifPath = RTF_Find(RTF, "[GIF]")
-        gifFile = gifPath
+        Dim gifPath As String = RTF_Find(RTF, "[GIF]")
         offX = 0
         offY = 0
         Dim gif As Bitmap
@@ -2393,7 +2382,7 @@ ErrHandler:
         Dim frame As Integer
         Dim frameBmp As Bitmap
         If Dir(gifPath, FileAttribute.Normal) <> "" Then
-            gif = New Bitmap(gifFile)
+            gif = New Bitmap(gifPath)
             dims = gif.FrameDimensionsList
             ' The first frame dimension is used both for the frame count and for selecting frames.
             dimension = New FrameDimension(dims(0))
@@ -2401,7 +2390,7 @@ ErrHandler:
             For frame = 0 To frameCount - 1
                 gr.Clear(Color.Black)
                 gif.SelectActiveFrame(dimension, frame)
-                frameBmp = New Bitmap(gif, gif.Width * 1, gif.Height * 1)
+                frameBmp = New Bitmap(gif, gif.Width, gif.Height)
                 If gif.Width < picW Then
                     offX = (picW - gif.Width) \ 2
                 Else

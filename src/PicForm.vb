@@ -315,8 +315,7 @@ Public Class PicForm
                 RTFx.SelectionStart = 12
                 RTFx.SelectionLength = 12
                 RTFx.SelectedText = "00000030300101100000000"
-                Dim TextZZ As String = "00000000000000000030300101100000000"
-                MainForm.FX_Datini(TextZZ)
+                MainForm.FX_Datini("00000000000000000030300101100000000")
                 RTFx.SelectionStart = 35
                 RTFx.SelectionLength = RTFx.TextLength - 35
                 RTFx.SelectedText = ""

@@ -105,7 +105,6 @@ l0:
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim YX As Int32
-        Dim rtfstr1 As String
         Dim rtfstr_add As String
         Dim rtf_p(8) As Int16
         Dim Bk_k As Int16
@@ -278,8 +277,7 @@ l0:
                 FX_DQ.SelectionLength = 12
                 FX_DQ.SelectedText = "00000030300101100000000"
                 ' Same default header with 12 leading zeros, 35 characters in all.
-                rtfstr1 = "00000000000000000030300101100000000"
-                MainForm.FX_Datini(rtfstr1)
+                MainForm.FX_Datini("00000000000000000030300101100000000")
                 FX_DQ.SelectionStart = 35
                 FX_DQ.SelectionLength = FX_DQ.TextLength - 35
                 FX_DQ.SelectedText = ""
@@ -539,7 +537,7 @@ l0:
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim Z_ID As Int32
         Dim xx As Int32
-        Call RTF_ZDHH(Ric2, CType(FXX_LS, Int16))
+        Call RTF_ZDHH(Ric2, FXX_LS)
         Z_ID = MainForm.Ri1.Lines.Length
         If Z_ID <> 0 Then
             Z_ID = Z_ID - 1
@@ -596,7 +594,7 @@ l0:
         Big_G = Graphics.FromImage(Big_Z)
         Big_G.Clear(Color.Black)
 
-        Call RTF_ZDHH(Ric2, CType(FXX_LS, Int16))
+        Call RTF_ZDHH(Ric2, FXX_LS)
         Z_ID = MainForm.Ri1.Lines.Length
         Dim xxs, yys As Int16
         xxs = 0 : yys = 0
@@ -620,7 +618,7 @@ l0:
                     ' instead of being added here.
                     Start_X = CType((FXX_LS - SL_Longs) \ 2, Int16)
                 ElseIf RiText1.Checked = True Then
-                    Start_X = CType((FXX_LS - SL_Longs), Int16)
+                    Start_X = FXX_LS - SL_Longs
                 Else
                     Start_X = 0
                 End If
@@ -682,11 +680,11 @@ l0:
                 Cross_high = 0
                 'ROWS_X的行数
                 If Z_ID <> 2 Then
-                    ROWS_X = RTF_HSS(Z_ID, CType(FYY_LS, Int16))
+                    ROWS_X = RTF_HSS(Z_ID, FYY_LS)
                 Else
                     ROWS_X = 2
                 End If
-                Cross_high = CType(FYY_LS \ ROWS_X, Int16)
+                Cross_high = FYY_LS \ ROWS_X
                 Add_High = 0
 
                 xx = MainForm.Ri1.GetFirstCharIndexFromLine(Z_ID - ROWS_X)

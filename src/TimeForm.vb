@@ -196,8 +196,6 @@ Public Class TimeForm
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Dim ZZ2 As Font
-        Dim XX_F As String
         Dim ZX1 As Integer
         Dim yy1 As Integer
         Dim ZZ1 As String = ""
@@ -305,11 +303,9 @@ Public Class TimeForm
         MainForm.TA_Picture(LED_No, 0)
         Call MainForm.TS_Picture(LED_No, 3)
         MainForm.Speed_ACTN_True(LED_No, False)
-        XX_F = ""
-        MainForm.PilText.Text = XX_F
+        MainForm.PilText.Text = ""
         MainForm.PilText.SelectAll()
-        ZZ2 = New Font("Arial", 9)
-        MainForm.PilText.SelectionFont = ZZ2
+        MainForm.PilText.SelectionFont = New Font("Arial", 9)
 
         MainForm.PilText.SelectionColor = Color_Data_TXT_TWD(Color1.SelectedIndex)
         Pil_Main(LED_No, LED_FX_No, Time_YL(XXX, YYY, Font1.SelectedIndex, Color_Data_TXT_TWD(Color1.SelectedIndex)))

@@ -84,8 +84,7 @@ Public NotInheritable Class UiThread
     End Function
 
     Private Shared Sub CloseMain()
-        Dim Main0 As newstm32.MainForm = newstm32.My.MyProject.Forms.MainForm
-        Main0.Dispose()
+        newstm32.My.MyProject.Forms.MainForm.Dispose()
         newstm32.My.MyProject.Forms.MainForm = Nothing
     End Sub
 End Class

@@ -11,7 +11,8 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
     <Global.Microsoft.VisualBasic.HideModuleName()> _
     Public Module Support
 
-        ' Shows the form modeless (every caller passes 0), beside its owner.
+        ' Shows the form modeless (every caller passes FormShowConstants.Modeless or 0), beside its
+        ' owner.
         Public Sub ShowForm(ByVal Form As Form, ByVal Modal As Integer, ByVal OwnerForm As Object)
             Form.Owner = TryCast(OwnerForm, Form)
             Form.Show()
